@@ -61,6 +61,7 @@ Public Class FpSpread
     Private _HorizontalScrollBarPolicy, _VerticalScrollBarPolicy As ScrollBarPolicy
     Private _TabStripPolicy As TabStripPolicy
     Private _TabStripRatio As Double = 0.5
+    Private widthZoom As Single = 1                   ' How much the form's scaling widened the control.
     Private vShown, hShown As Boolean                 ' Which scroll bars the last layout showed.
     Private activeIndex As Integer
     Private editRow As Integer = -1                   ' Row of the cell being typed into, or -1.
@@ -173,12 +174,16 @@ Public Class FpSpread
         Return Math.Max(1, CInt(sheet.Rows.Default.Height))
     End Function
 
+    Private Function ColumnWidth(ByVal sheet As SheetView, ByVal column As Integer) As Integer
+        Return CInt(sheet.Columns(column).Width * widthZoom)
+    End Function
+
     ''' <summary>
     ''' The part of the control that shows cells, right of the row header and below the column
     ''' header, less the scroll bars and tab strip.
     ''' </summary>
     Private Function CellArea(ByVal sheet As SheetView, ByVal withVertical As Boolean, ByVal withBottom As Boolean) As Rectangle
-        Dim left As Integer = 1 + If(sheet.RowHeader.ColumnCount > 0, RowHeaderWidth, 0)
+        Dim left As Integer = 1 + If(sheet.RowHeader.ColumnCount > 0, CInt(RowHeaderWidth * widthZoom), 0)
         Dim right As Integer = Width - 1 - If(withVertical, SystemInformation.VerticalScrollBarWidth, 0)
         Dim bottom As Integer = Height - 1 - If(withBottom, SystemInformation.HorizontalScrollBarHeight, 0)
         Return Rectangle.FromLTRB(left, 1 + RowHeight(sheet), Math.Max(left, right), Math.Max(1 + RowHeight(sheet), bottom))
@@ -197,11 +202,11 @@ Public Class FpSpread
         Dim x As Integer = area.Left
         Dim c As Integer
         For c = hScroll.Value To column - 1
-            x += CInt(sheet.Columns(c).Width)
+            x += ColumnWidth(sheet, c)
         Next c
         Dim y As Integer = area.Top + (row - vScroll.Value) * RowHeight(sheet)
         If x >= area.Right OrElse y >= area.Bottom Then Return Rectangle.Empty
-        Return New Rectangle(x, y, CInt(sheet.Columns(column).Width), RowHeight(sheet))
+        Return New Rectangle(x, y, ColumnWidth(sheet, column), RowHeight(sheet))
     End Function
 
     ''' <summary>
@@ -212,10 +217,10 @@ Public Class FpSpread
         If sheet Is Nothing Then Return
         Dim showV, showH As Boolean
         Dim area As Rectangle
-        Dim allWidth As Single = 0
+        Dim allWidth As Integer = 0
         Dim i As Integer
         For i = 0 To sheet.ColumnCount - 1
-            allWidth += sheet.Columns(i).Width
+            allWidth += ColumnWidth(sheet, i)
         Next i
         ' Two passes, since one bar can take the room that makes the other one needed.
         For i = 1 To 2
@@ -253,6 +258,15 @@ Public Class FpSpread
         Invalidate()
     End Sub
 
+    ''' <summary>
+    ''' The form's scaling to its font widens the columns too.
+    ''' </summary>
+    Protected Overrides Sub ScaleCore(ByVal dx As Single, ByVal dy As Single)
+        widthZoom *= dx
+        MyBase.ScaleCore(dx, dy)
+        Relayout()
+    End Sub
+
     Protected Overrides Sub OnSizeChanged(ByVal e As EventArgs)
         MyBase.OnSizeChanged(e)
         Relayout()
@@ -287,7 +301,7 @@ Public Class FpSpread
         x = area.Left
         For c = hScroll.Value To sheet.ColumnCount - 1
             If x >= area.Right Then Exit For
-            w = CInt(sheet.Columns(c).Width)
+            w = ColumnWidth(sheet, c)
             box = New Rectangle(x, 1, w, rowH)
             g.FillRectangle(SystemBrushes.Control, box)
             g.DrawRectangle(SystemPens.ControlDark, box)
@@ -307,7 +321,7 @@ Public Class FpSpread
             For c = hScroll.Value To sheet.ColumnCount - 1
                 If x >= area.Right Then Exit For
                 column = sheet.Columns(c)
-                box = New Rectangle(x, y, CInt(column.Width), rowH)
+                box = New Rectangle(x, y, ColumnWidth(sheet, c), rowH)
                 If Not sheet.Cells(r, c).BackColor.IsEmpty Then
                     Using back As New SolidBrush(sheet.Cells(r, c).BackColor)
                         g.FillRectangle(back, box)
