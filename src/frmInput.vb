@@ -1103,8 +1103,17 @@ Public Class frmInput
             Next i
         End If
 
+        ' The layers are loaded whatever NoRefractionAnalysis is; Load and Accept read them.
+        ReDim nVel(nLayers), nThk(nInterfaces)
+        For i = 1 To nLayers
+            nVel(i) = Project.Vel(i)
+        Next i
+        For i = 1 To nInterfaces
+            nThk(i) = Project.Thick(i)
+        Next i
+
         If Not NoRefractionAnalysis Then
-            ReDim ArrivalTimes(24), nLayNum(24), RFRtimes(24, nLayers), nXcrit(nLayers), nVel(nLayers), nThk(nInterfaces)
+            ReDim ArrivalTimes(24), nLayNum(24), RFRtimes(24, nLayers), nXcrit(nLayers)
             For i = 1 To 24
                 ArrivalTimes(i) = Project.FirstArrivals(i)
                 nLayNum(i) = Project.GeoLayNum(i)
@@ -1115,10 +1124,6 @@ Public Class frmInput
 
             For i = 1 To nLayers
                 nXcrit(i) = Project.CritDist(i)
-                nVel(i) = Project.Vel(i)
-            Next i
-            For i = 1 To nInterfaces
-                nThk(i) = Project.Thick(i)
             Next i
         End If
 
