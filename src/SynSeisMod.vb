@@ -198,7 +198,6 @@ Module SynSeisMod
         e.Graphics.DrawRectangle(myPen, BoxX, YstartF, Hwid, YendF - YstartF)
 
         ' Clean up.
-        e.Graphics.Dispose()
         myPen.Dispose()
 
     End Sub

@@ -493,7 +493,6 @@ PrntyAxis:
         YAxisStrt = YAxisStrt + 4.5
         ' The report box starts 4.5 inches below the top of the axis.
         Call Add_Information_Box(e, MarginWidth, PrntWd, YAxisStrt)
-        e.Graphics.Dispose()
         LabelFont.Dispose()
         TitleFont.Dispose()
         AxisFont.Dispose()

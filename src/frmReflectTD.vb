@@ -1100,7 +1100,6 @@ Public Class frmReflectTD
         Add_Information_Box(e, Left, w, yAxis)
 
         'Release GDI resources when done:
-        e.Graphics.Dispose()
         UsePen.Dispose()
         fMed.Dispose()
         fBig.Dispose()

@@ -734,7 +734,6 @@ Public Class frmRefractTD
         Add_Information_Box(e, LMarg, pw, ty)
 
 
-        e.Graphics.Dispose()
         pen0.Dispose()
         pen1.Dispose()
         pen2.Dispose()
