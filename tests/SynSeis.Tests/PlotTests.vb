@@ -1,0 +1,185 @@
+''' <summary>
+''' The Plot menu: the seismogram (job 10), the trace forms (job 11) and the time-distance curves
+''' (jobs 12 and 13), with the print choices of frmSelPrnt.
+''' </summary>
+Public Class PlotTests
+
+    Private Shared Sub RightClick(ByVal target As Control, ByVal x As Single, ByVal y As Single)
+        GetType(Control).GetMethod("OnMouseDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(target, {New MouseEventArgs(MouseButtons.Right, 1, CInt(x), CInt(y), 0)})
+    End Sub
+
+    ''' <summary>
+    ''' Draws the reflection seismogram with the given delay. Returns the first sample of trace 1
+    ''' that a wavelet reaches, and the trace's width in samples.
+    ''' </summary>
+    Private Shared Function Draw(ByVal Dlg As frmPltSeis, ByVal delay As String) As Integer()
+        Dlg.chkReflect.Checked = True
+        Dlg.optFor.Checked = True
+        Dlg.optWiggle.Checked = True
+        Dlg.editSweep.Text = "300"
+        Dlg.editDelay.Text = delay
+        Dlg.cmdDraw.PerformClick()
+        Dim Trace(,) As Single = DirectCast(PrivateField(Dlg, "Trace"), Single(,))
+        Return {Enumerable.Range(1, Trace.GetUpperBound(1)).First(Function(j) Trace(1, j) <> 0), Trace.GetUpperBound(1)}
+    End Function
+
+    <Fact>
+    Public Sub SeismogramPlacesEachWaveletAtItsArrivalLessTheDelay()
+        Load(TwoInterfaces)
+        Dim Plain(), Delayed() As Integer
+        Using Main As New frmMain, Windows As New Modals(Sub(f)
+                                                             Plain = Draw(DirectCast(f, frmPltSeis), "0")
+                                                             f.Close()
+                                                         End Sub)
+            Main.mnuPlotSeismogram.PerformClick()
+        End Using
+        Using Dlg As New frmPltSeis
+            Dlg.Show()
+            Delayed = Draw(Dlg, "5")
+        End Using
+        ' The direct wave reaches geophone 1 at 10 ms: sample Int(width * (10 - delay) / 300) + 2.
+        Assert.Equal(Int(Plain(1) * 10 / 300) + 2, Plain(0))
+        Assert.Equal(Int(Plain(1) * 5 / 300) + 2, Delayed(0))
+    End Sub
+
+    <Fact>
+    Public Sub SeismogramNeedsAnAnalysisTypeAndOffersOnlyReflectionAfterAnInversion()
+        Load(Inverted, Modals.Press(DialogResult.Yes))
+        Using Dlg As New frmPltSeis
+            Dlg.Show()
+            Assert.False(Dlg.chkRefract.Enabled)
+            Assert.True(Dlg.chkReflect.Checked)
+        End Using
+
+        Load(TwoInterfaces)
+        Using Dlg As New frmPltSeis, Boxes As New Modals()
+            Dlg.Show()
+            Dlg.cmdDraw.PerformClick()
+            Assert.Equal({"Warning: Type of analysis has not be selected!"}, Boxes.Seen.ToArray)
+            Assert.False(Dlg.cmdPrint.Enabled)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SeismogramPrintsAloneAfterTheAxesOrWithItsReport()
+        Load(TwoInterfaces)
+        Using Dlg As New frmPltSeis
+            Dlg.Show()
+            Draw(Dlg, "0")
+            Assert.True(Dlg.cmdPrint.Enabled)
+            Dlg.optSeisOnly.Checked = True
+            Using Boxes As New Modals(Sub(f) DirectCast(f, frmAxesDim).cmdCancel.PerformClick())
+                Dlg.cmdPrint.PerformClick()
+                Assert.Single(Boxes.Seen)
+            End Using
+            Assert.Equal(0, ChkErr)
+
+            ' With the short report the axes are fixed, and the printer is asked for next.
+            xAxisIn = 8
+            Dlg.optSeisShortRept.Checked = True
+            Using Boxes As New Modals()
+                Dlg.cmdPrint.PerformClick()
+                Assert.Single(Boxes.Seen)
+            End Using
+            Assert.Equal({5.5F, 3.5F}, {xAxisIn, yAxisIn})
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub TraceFormChangesAreKeptOnAcceptOnly()
+        Dim Edit As Action(Of frmWaveForm) = Sub(Dlg)
+                                                  Dlg.optAirSig.Checked = True
+                                                  Dlg.editAmp.Text = "60"
+                                                  Dlg.editFreq.Text = "450"
+                                                  Dlg.cmdDraw.PerformClick()
+                                              End Sub
+        Using Main As New frmMain, Windows As New Modals(Sub(f)
+                                                             Edit(DirectCast(f, frmWaveForm))
+                                                             DirectCast(f, frmWaveForm).cmdCancel.PerformClick()
+                                                         End Sub,
+                                                         Sub(f)
+                                                             Edit(DirectCast(f, frmWaveForm))
+                                                             DirectCast(f, frmWaveForm).cmdAccept.PerformClick()
+                                                         End Sub)
+            Main.mnuPlotTraceForm.PerformClick()
+            Assert.Equal({80, 2.0F}, {AirAmp, AirFreq})
+            Main.mnuPlotTraceForm.PerformClick()
+        End Using
+        ' The frequency box shows 150 times the stored value.
+        Assert.Equal({60, 3.0F, SeisAmp}, {AirAmp, AirFreq, 40})
+        AirAmp = 80
+        AirFreq = 2.0
+    End Sub
+
+    <Fact>
+    Public Sub RefractionCurveTellsAboutTheGeophoneRightClicked()
+        Load(TwoInterfaces)
+        Dim Shown As New List(Of String)
+        Using Main As New frmMain, Windows As New Modals(Sub(f)
+                                                             Dim Dlg As frmRefractTD = DirectCast(f, frmRefractTD)
+                                                             Dlg.Refresh()
+                                                             Dim GeoXY(,) As Single = DirectCast(PrivateField(Dlg, "GeoXY"), Single(,))
+                                                             RightClick(Dlg.picTD, GeoXY(24, 1), GeoXY(24, 2))
+                                                             Shown.AddRange({Dlg.lblGeoNum.Text, Dlg.lblArrTime.Text, Dlg.lblLayerNum.Text})
+                                                             Dlg.Close()
+                                                         End Sub)
+            Main.mnuPlotRefractionCurve.PerformClick()
+        End Using
+        Assert.Equal({"  Geophone Number: 24", "  Arrival Time: " & Project.FirstArrivals(24).ToString("#,##0.0") & " msec", "  Assigned Layer Number: 3"}, Shown.ToArray)
+    End Sub
+
+    <Fact>
+    Public Sub ReflectionCurveTellsTheDirectWaveFromTheReflections()
+        Load(TwoInterfaces)
+        Dim Shown As New List(Of String)
+        Using Main As New frmMain, Windows As New Modals(Sub(f)
+                                                             Dim Dlg As frmReflectTD = DirectCast(f, frmReflectTD)
+                                                             Dlg.Refresh()
+                                                             Dim DirXY(,) As Single = DirectCast(PrivateField(Dlg, "DirXY"), Single(,))
+                                                             Dim GeoXY(,,) As Single = DirectCast(PrivateField(Dlg, "GeoXY"), Single(,,))
+                                                             RightClick(Dlg.picTD, DirXY(1, 1), DirXY(1, 2))
+                                                             Shown.Add(Dlg.lblLayerNum.Text)
+                                                             RightClick(Dlg.picTD, GeoXY(2, 24, 1), GeoXY(2, 24, 2))
+                                                             Shown.AddRange({Dlg.lblLayerNum.Text, Dlg.lblArrTime.Text})
+                                                             Dlg.Close()
+                                                         End Sub)
+            Main.mnuPlotReflectionCurve.PerformClick()
+        End Using
+        Assert.Equal({"  Direct Wave Arrival", "  Interface No: 2", "  Arrival Time: " & Format(Project.RFL_Times(24, 3), "#,##0.0") & " msec"}, Shown.ToArray)
+    End Sub
+
+    <Fact>
+    Public Sub CurvePrintOffersTheCurveAloneOrWithTheModelOrNothing()
+        Load(TwoInterfaces)
+        Dim Pick As Func(Of Boolean, Action(Of Form)) = Function(alone) Sub(f)
+                                                                          DirectCast(f, frmSelPrnt).optTDInfo.Checked = Not alone
+                                                                          DirectCast(f, frmSelPrnt).cmdAccept.PerformClick()
+                                                                      End Sub
+        Using Dlg As New frmRefractTD
+            Dlg.Show()
+            Using Boxes As New Modals(Sub(f) DirectCast(f, frmSelPrnt).cmdCancel.PerformClick())
+                Dlg.cmdPrint.PerformClick()
+                Assert.Single(Boxes.Seen)
+            End Using
+            Assert.Equal(0, ChkErr)
+
+            ' The curve alone asks for the axis lengths first; cancelling them stops the print.
+            Using Boxes As New Modals(Pick(True), Sub(f) DirectCast(f, frmAxesDim).cmdCancel.PerformClick())
+                Dlg.cmdPrint.PerformClick()
+                Assert.Equal(2, Boxes.Seen.Count)
+                Assert.StartsWith("Select X and Y Axes Dimensions", Boxes.Seen(1))
+            End Using
+            Assert.True(PrntTDOnly)
+            Assert.Equal(0, ChkErr)
+
+            ' With the model information the axes are fixed, and the printer is asked for next.
+            Using Boxes As New Modals(Pick(False))
+                Dlg.cmdPrint.PerformClick()
+                Assert.Equal(2, Boxes.Seen.Count)
+            End Using
+            Assert.False(PrntTDOnly)
+            Assert.Equal({4.75F, 3.25F}, {xAxisIn, yAxisIn})
+        End Using
+    End Sub
+
+End Class
