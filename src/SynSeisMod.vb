@@ -95,7 +95,7 @@ Module SynSeisMod
 
         ' Based on the font size, determine the line spacing.
         XstartF = XstartF + 0.15
-        Dim A As SizeF = e.Graphics.MeasureString("O", myFont)
+        Dim A As SizeF = PrintedSize(e.Graphics, "O", myFont)
         ' The line pitch is 1.25 times the height of one character in the 10-point font.
         Prog_Y = A.Height * 1.25
 
@@ -107,9 +107,9 @@ Module SynSeisMod
         ' Titles longer than 50 characters are cut to 50 and marked with "...".
         If Len(Ftemp) > 50 Then
             Ftemp = Ftemp.Remove(50, Len(Ftemp) - 50)
-            e.Graphics.DrawString("Project Title:  " & Ftemp & "...", myFont, New SolidBrush(Color.Black), XendF, YendF)
+            PrintString(e.Graphics, "Project Title:  " & Ftemp & "...", myFont, New SolidBrush(Color.Black), XendF, YendF)
         Else
-            e.Graphics.DrawString("Project Title:  " & Ftemp, myFont, New SolidBrush(Color.Black), XendF, YendF)
+            PrintString(e.Graphics, "Project Title:  " & Ftemp, myFont, New SolidBrush(Color.Black), XendF, YendF)
         End If
 
         ' FileName.
@@ -125,42 +125,42 @@ Module SynSeisMod
         End If
         If Len(Ftemp) > 50 Then
             Ftemp = Ftemp.Remove(50, Len(Ftemp) - 50)
-            e.Graphics.DrawString("Project File Name:  " & Ftemp & "...", myFont, New SolidBrush(Color.Black), XendF, YendF)
+            PrintString(e.Graphics, "Project File Name:  " & Ftemp & "...", myFont, New SolidBrush(Color.Black), XendF, YendF)
         Else
-            e.Graphics.DrawString("Project File Name:  " & Ftemp, myFont, New SolidBrush(Color.Black), XendF, YendF)
+            PrintString(e.Graphics, "Project File Name:  " & Ftemp, myFont, New SolidBrush(Color.Black), XendF, YendF)
         End If
 
         ' Interfaces.
         YendF = YendF + Prog_Y
-        e.Graphics.DrawString("Number of Interfaces:  " & Project.Interfaces.ToString, myFont, New SolidBrush(Color.Black), XendF, YendF)
+        PrintString(e.Graphics, "Number of Interfaces:  " & Project.Interfaces.ToString, myFont, New SolidBrush(Color.Black), XendF, YendF)
 
         ' Shot offset.
         YendF = YendF + Prog_Y
-        e.Graphics.DrawString("Shot Offset:  " & Project.ShotOffset.ToString & Dlbl, myFont, New SolidBrush(Color.Black), XendF, YendF)
+        PrintString(e.Graphics, "Shot Offset:  " & Project.ShotOffset.ToString & Dlbl, myFont, New SolidBrush(Color.Black), XendF, YendF)
 
         ' Spacing information.
         YendF = YendF + Prog_Y
         ' Any SpacType other than "C" is reported as variable spacing.
         If Project.SpacType = "C" Then
-            e.Graphics.DrawString("Geophone Spacing:  " & Project.ConstGeoSpac.ToString & Dlbl, myFont, New SolidBrush(Color.Black), XendF, YendF)
+            PrintString(e.Graphics, "Geophone Spacing:  " & Project.ConstGeoSpac.ToString & Dlbl, myFont, New SolidBrush(Color.Black), XendF, YendF)
         Else
-            e.Graphics.DrawString("Geophone Spacing:  Variable", myFont, New SolidBrush(Color.Black), XendF, YendF)
+            PrintString(e.Graphics, "Geophone Spacing:  Variable", myFont, New SolidBrush(Color.Black), XendF, YendF)
         End If
 
         ' Total Spread Length.
         XendF = XstartF + 2.8
         ' GeoSpacing holds positions measured from the shot, so entry MAXPHONES, the last
         ' geophone, serves as the spread length.
-        e.Graphics.DrawString("Total Spread Length:  " & Project.GeoSpacing(MAXPHONES).ToString & Dlbl, myFont, New SolidBrush(Color.Black), XendF, YendF)
+        PrintString(e.Graphics, "Total Spread Length:  " & Project.GeoSpacing(MAXPHONES).ToString & Dlbl, myFont, New SolidBrush(Color.Black), XendF, YendF)
         YendF = YendF + Prog_Y
 
         ' Layered Earth Model data.  Header first.
         XendF = XstartF + 1.0
         ' Any Units value other than "E" prints the metric headings.
         If Project.Units = "E" Then
-            e.Graphics.DrawString("Layer No.    Thickness (ft)     Depth (ft)     Velocity (ft/s)", myFont, New SolidBrush(Color.Black), XendF, YendF)
+            PrintString(e.Graphics, "Layer No.    Thickness (ft)     Depth (ft)     Velocity (ft/s)", myFont, New SolidBrush(Color.Black), XendF, YendF)
         Else
-            e.Graphics.DrawString("Layer No.    Thickness (m)     Depth (m)     Velocity (m/s)", myFont, New SolidBrush(Color.Black), XendF, YendF)
+            PrintString(e.Graphics, "Layer No.    Thickness (m)     Depth (m)     Velocity (m/s)", myFont, New SolidBrush(Color.Black), XendF, YendF)
         End If
 
         ' Next, individual layer data.
@@ -181,13 +181,13 @@ Module SynSeisMod
             End If
 
             XendF = XstartF + 1.2
-            e.Graphics.DrawString(No.PadLeft(2), myFont, New SolidBrush(Color.Black), XendF, YendF)
+            PrintString(e.Graphics, No.PadLeft(2), myFont, New SolidBrush(Color.Black), XendF, YendF)
             XendF = XstartF + 1.85
-            e.Graphics.DrawString(D.PadLeft(7), myFont, New SolidBrush(Color.Black), XendF, YendF)
+            PrintString(e.Graphics, D.PadLeft(7), myFont, New SolidBrush(Color.Black), XendF, YendF)
             XendF = XstartF + 2.85
-            e.Graphics.DrawString(Lbl.PadLeft(7), myFont, New SolidBrush(Color.Black), XendF, YendF)
+            PrintString(e.Graphics, Lbl.PadLeft(7), myFont, New SolidBrush(Color.Black), XendF, YendF)
             XendF = XstartF + 3.7
-            e.Graphics.DrawString(V.PadLeft(8), myFont, New SolidBrush(Color.Black), XendF, YendF)
+            PrintString(e.Graphics, V.PadLeft(8), myFont, New SolidBrush(Color.Black), XendF, YendF)
         Next i
 
         ' Draw the rectangle that contains the above information.
@@ -201,6 +201,34 @@ Module SynSeisMod
         myPen.Dispose()
 
     End Sub
+
+    ''' <summary>
+    ''' Mono's libgdiplus lays out text on a printed page in points whatever the page unit, and
+    ''' sizes its fonts for the display's pixels, so that text comes out DpiX / 72 times too large.
+    ''' Text drawn at this scale comes out at its size; it is 1 where text follows the page unit.
+    ''' </summary>
+    Public ReadOnly PrintTextScale As Single = If(Type.GetType("Mono.Runtime") Is Nothing, 1, 72 / Graphics.FromHwnd(IntPtr.Zero).DpiX)
+
+    ''' <summary>
+    ''' DrawString for the print routines, which work in inches. A translation moves text in the
+    ''' page unit also under Mono, where the position given to DrawString would be taken in points.
+    ''' </summary>
+    Public Sub PrintString(ByVal g As Graphics, ByVal text As String, ByVal font As Font, ByVal brush As Brush, ByVal x As Single, ByVal y As Single)
+        g.TranslateTransform(x, y)
+        g.ScaleTransform(PrintTextScale, PrintTextScale)
+        g.DrawString(text, font, brush, 0, 0)
+        g.ScaleTransform(1 / PrintTextScale, 1 / PrintTextScale)
+        g.TranslateTransform(-x, -y)
+    End Sub
+
+    ''' <summary>
+    ''' MeasureString for the print routines, in inches, of text drawn by PrintString.
+    ''' </summary>
+    Public Function PrintedSize(ByVal g As Graphics, ByVal text As String, ByVal font As Font) As SizeF
+        Dim Size As SizeF = g.MeasureString(text, font)
+        If Type.GetType("Mono.Runtime") Is Nothing Then Return Size
+        Return New SizeF(Size.Width * PrintTextScale / 72, Size.Height * PrintTextScale / 72)
+    End Function
 
     Public Sub Compute_Reflection_Times(ByVal V() As Single, ByVal Thk() As Single, ByVal nLay As Integer, ByVal Spacing() As Single, ByRef ReflTimes(,) As Single)
 

@@ -329,10 +329,10 @@ NextI:  Next
         YAxisStrt = marginTop
         ' Position at top of page without margin               
         Prnt = "Synthetic Seismogram"
-        SizeOfString = e.Graphics.MeasureString(Prnt, TitleFont)
+        SizeOfString = PrintedSize(e.Graphics, Prnt, TitleFont)
         StartX = MarginWidth + ((PrntWd - SizeOfString.Width) / 2)
         StartY = marginTop
-        e.Graphics.DrawString(Prnt, TitleFont, Brushes.Black, StartX, StartY)
+        PrintString(e.Graphics, Prnt, TitleFont, Brushes.Black, StartX, StartY)
         ' Position at top of page with margin                  
         YAxisStrt = YAxisStrt + (SizeOfString.Height * 3)
         ' Need to account for above string and one blank line 
@@ -419,10 +419,10 @@ NextI:  Next
                     e.Graphics.DrawLine(TmpPen, TmpX, TickY, TmpX, TickY + TickLen)
                     datum = IncNum * GrndRoll
                     Prnt = datum.ToString("####0")
-                    SizeOfString = e.Graphics.MeasureString(Prnt, AxisFont)
+                    SizeOfString = PrintedSize(e.Graphics, Prnt, AxisFont)
                     StartX = TmpX - (SizeOfString.Width / 2)
                     StartY = TickY + (TickLen * 1.5)
-                    e.Graphics.DrawString(Prnt, AxisFont, Brushes.Black, StartX, StartY)
+                    PrintString(e.Graphics, Prnt, AxisFont, Brushes.Black, StartX, StartY)
                 Else : GoTo PrntyAxis
                 End If
                 GrndRoll = GrndRoll + 1
@@ -435,10 +435,10 @@ NextI:  Next
                     e.Graphics.DrawLine(TmpPen, TmpX, TickY, TmpX, TickY + TickLen)
                     datum = IncNum * i
                     Prnt = datum.ToString("####0")
-                    SizeOfString = e.Graphics.MeasureString(Prnt, AxisFont)
+                    SizeOfString = PrintedSize(e.Graphics, Prnt, AxisFont)
                     StartX = TmpX - (SizeOfString.Width / 2)
                     StartY = TickY + (TickLen * 1.5)
-                    e.Graphics.DrawString(Prnt, AxisFont, Brushes.Black, StartX, StartY)
+                    PrintString(e.Graphics, Prnt, AxisFont, Brushes.Black, StartX, StartY)
                 Else : GoTo PrntyAxis
                 End If
             Next
@@ -446,10 +446,10 @@ NextI:  Next
 
         ' Print "TIME" label                                                     
 PrntyAxis:
-        SizeOfString = e.Graphics.MeasureString("Time (ms)", LabelFont)
+        SizeOfString = PrintedSize(e.Graphics, "Time (ms)", LabelFont)
         StartX = XAxisStrt + ((SynSeisMod.xAxisIn - SizeOfString.Width) / 2)
         StartY = YAxisStrt + SynSeisMod.yAxisIn + (SizeOfString.Height * 1.25)
-        e.Graphics.DrawString("Time (ms)", LabelFont, New SolidBrush _
+        PrintString(e.Graphics, "Time (ms)", LabelFont, New SolidBrush _
                              (Color.Black), StartX, StartY)
         ' Print geophone labels left of the seismogram                
         If optFor.Checked Then
@@ -457,32 +457,32 @@ PrntyAxis:
                 TmpInt = 25 - i
                 ' PadLeft keeps one-digit numbers right-aligned with two-digit ones.
                 Prnt = TmpInt.ToString("##").PadLeft(2)
-                SizeOfString = e.Graphics.MeasureString(Prnt, AxisFont)
+                SizeOfString = PrintedSize(e.Graphics, Prnt, AxisFont)
                 StartX = XAxisStrt - (1.2 * SizeOfString.Width)
                 StartY = YAxisStrt + (i * Y_Inc) - Y_Inc - (SizeOfString.Height / 2)
-                e.Graphics.DrawString(Prnt, AxisFont, Brushes.Black, StartX, StartY)
+                PrintString(e.Graphics, Prnt, AxisFont, Brushes.Black, StartX, StartY)
             Next
         ElseIf optRev.Checked Then
             For i = 1 To 24
                 Prnt = i.ToString("##").PadLeft(2)
-                SizeOfString = e.Graphics.MeasureString(Prnt, AxisFont)
+                SizeOfString = PrintedSize(e.Graphics, Prnt, AxisFont)
                 StartX = XAxisStrt - (1.2 * SizeOfString.Width)
                 StartY = YAxisStrt + (i * Y_Inc) - Y_Inc - (SizeOfString.Height / 2)
-                e.Graphics.DrawString(Prnt, AxisFont, Brushes.Black, StartX, StartY)
+                PrintString(e.Graphics, Prnt, AxisFont, Brushes.Black, StartX, StartY)
             Next
         End If
         Ind = "Geophone Number"
         ' The width of the last geophone label is used to keep the rotated title clear of the
         ' numbers.
         TextWidth = SizeOfString.Width
-        SizeOfString = e.Graphics.MeasureString(Ind, LabelFont)
+        SizeOfString = PrintedSize(e.Graphics, Ind, LabelFont)
         StartX = XAxisStrt - TickLen - (2 * TextWidth) - SizeOfString.Height
         ' Adding half the string width centres the rotated text vertically, because after a 270
         ' degree turn the text runs upward from the origin.
         StartY = YAxisStrt + (SynSeisMod.yAxisIn / 2) + (SizeOfString.Width / 2)
         e.Graphics.TranslateTransform(StartX, StartY)
         e.Graphics.RotateTransform((270))
-        e.Graphics.DrawString(Ind, LabelFont, New SolidBrush _
+        PrintString(e.Graphics, Ind, LabelFont, New SolidBrush _
                              (Color.Black), 0, 0)
         ' The transform must be reset, or everything drawn later would be rotated too.
         e.Graphics.ResetTransform()

@@ -714,10 +714,10 @@ Public Class frmReflectTD
         'Write chart caption at the top of the page:
         Dim s As String = "Reflection Time-Distance Curve"
         Dim sSS As SizeF
-        sSS = e.Graphics.MeasureString(s, fBig)
+        sSS = PrintedSize(e.Graphics, s, fBig)
         Dim Upper As Single = Left + (w - sSS.Width) / 2
         Dim Lower As Single = Top
-        e.Graphics.DrawString(s, fBig, Brushes.Black, Upper, Lower)
+        PrintString(e.Graphics, s, fBig, Brushes.Black, Upper, Lower)
 
         'First draw the strip-chart plot border:
         Upper = Left + (w - xAxisIn) / 2
@@ -744,17 +744,17 @@ Public Class frmReflectTD
 
             'Next, label the tic mark:
             dtAxis = Format((j * DistScale), "###0.0")
-            dtSS = e.Graphics.MeasureString(dtAxis, fTiny)                      'Measure string
+            dtSS = PrintedSize(e.Graphics, dtAxis, fTiny)                      'Measure string
             Upper = xSpacing - (dtSS.Width / 2)
             Lower = ySpacing + tY + dtSS.Height * 0.25!
-            e.Graphics.DrawString(dtAxis, fTiny, New SolidBrush(Color.Black), Upper, Lower)
+            PrintString(e.Graphics, dtAxis, fTiny, New SolidBrush(Color.Black), Upper, Lower)
         Next j
 
         'Now label the x-axis (distance axis):
-        dtSS = e.Graphics.MeasureString(xTitle, fMed)                           'Measure string
+        dtSS = PrintedSize(e.Graphics, xTitle, fMed)                           'Measure string
         Upper = xAxis + (xAxisIn - dtSS.Width) / 2
         Lower = ySpacing + 1.25! * dtSS.Height
-        e.Graphics.DrawString(xTitle, fMed, New SolidBrush(Color.Black), Upper, Lower)
+        PrintString(e.Graphics, xTitle, fMed, New SolidBrush(Color.Black), Upper, Lower)
 
         'Draw the timewise scale and label it (just as for the distance scale):
         Dim UnitTime As Single = yAxisIn / nMax    'Inches per unit time
@@ -767,31 +767,31 @@ Public Class frmReflectTD
             e.Graphics.DrawLine(UsePen, xSpacing, ySpacing, xSpacing - tY, ySpacing)
 
             'Next, label the tic mark:
-            ztSS = e.Graphics.MeasureString(dtAxis, fTiny)                      'Measure string
+            ztSS = PrintedSize(e.Graphics, dtAxis, fTiny)                      'Measure string
             xt1 = xSpacing - ztSS.Width - tY
             yt1 = ySpacing - ztSS.Height / 2
-            e.Graphics.DrawString(dtAxis, fTiny, New SolidBrush(Color.Black), xt1, yt1)
+            PrintString(e.Graphics, dtAxis, fTiny, New SolidBrush(Color.Black), xt1, yt1)
 
             'Also draw and label the tic on the right side of the time line:
             e.Graphics.DrawLine(UsePen, xSpacing + xAxisIn, ySpacing, _
                                         (xSpacing + xAxisIn + tY), ySpacing)
             'Like before, label the tic to the right of the line:
-            ztSS = e.Graphics.MeasureString(dtAxis, fTiny)
+            ztSS = PrintedSize(e.Graphics, dtAxis, fTiny)
             xt1 = xSpacing + xAxisIn + tY
             yt1 = ySpacing - ztSS.Height / 2
-            e.Graphics.DrawString(dtAxis, fTiny, New SolidBrush(Color.Black), xt1, yt1)
+            PrintString(e.Graphics, dtAxis, fTiny, New SolidBrush(Color.Black), xt1, yt1)
         Next j
 
         'Draw rotated y axis label to the left of the time line:
         yTitle = "Time (ms)"
 
         Dim offSize As Single = ztSS.Width
-        dtSS = e.Graphics.MeasureString(yTitle, fMed)
+        dtSS = PrintedSize(e.Graphics, yTitle, fMed)
         xSpacing = xAxis - 2.0! * tY - offSize - dtSS.Height
         ySpacing = yAxis - (yAxisIn - dtSS.Width) / 2
         e.Graphics.TranslateTransform(xSpacing, ySpacing)
         e.Graphics.RotateTransform(270)
-        e.Graphics.DrawString(yTitle, fMed, New SolidBrush(Color.Black), 0, 0)
+        PrintString(e.Graphics, yTitle, fMed, New SolidBrush(Color.Black), 0, 0)
 
         'Then draw rotated y axis label to right of the time line axis:
         xSpacing = xAxis + xAxisIn + 2.0! * tY + offSize + dtSS.Height
@@ -799,7 +799,7 @@ Public Class frmReflectTD
         e.Graphics.ResetTransform()
         e.Graphics.TranslateTransform(xSpacing, ySpacing)
         e.Graphics.RotateTransform(90.0!)
-        e.Graphics.DrawString(yTitle, fMed, New SolidBrush(Color.Black), 0, 0)
+        PrintString(e.Graphics, yTitle, fMed, New SolidBrush(Color.Black), 0, 0)
         e.Graphics.ResetTransform()
 
         'Plot the direct wave first (it should be solid line):
@@ -937,10 +937,10 @@ Public Class frmReflectTD
                     e.Graphics.FillRectangle(Brushes.Red, xCenter, yCenter, DotWidth, DotHeight)
 
                     'Next label it:
-                    dtSS = e.Graphics.MeasureString("Direct", fTitle)           'Measure string
+                    dtSS = PrintedSize(e.Graphics, "Direct", fTitle)           'Measure string
                     xt1 = xUpper + 0.1!
                     yt1 = Lower - dtSS.Height / 2
-                    e.Graphics.DrawString("Direct", fTitle, New SolidBrush(Color.Red), xt1, yt1)
+                    PrintString(e.Graphics, "Direct", fTitle, New SolidBrush(Color.Red), xt1, yt1)
 
                 Case 2
                     'Square dot symbol:
@@ -955,10 +955,10 @@ Public Class frmReflectTD
                     e.Graphics.DrawRectangle(MyPen, xCenter, yCenter, DotWidth, DotHeight)
 
                     'Next label it:
-                    dtSS = e.Graphics.MeasureString("1", fTitle)                'Measure string
+                    dtSS = PrintedSize(e.Graphics, "1", fTitle)                'Measure string
                     xt1 = xUpper + 0.1!
                     yt1 = Lower - dtSS.Height / 2
-                    e.Graphics.DrawString("1", fTitle, MyBrush, xt1, yt1)
+                    PrintString(e.Graphics, "1", fTitle, MyBrush, xt1, yt1)
 
                 Case 3
                     'Circle dot symbol:
@@ -970,10 +970,10 @@ Public Class frmReflectTD
                     e.Graphics.DrawEllipse(MyPen, xCenter, yCenter, DotWidth, DotHeight)
 
                     'Next label it:
-                    dtSS = e.Graphics.MeasureString("2", fTitle)                'Measure string
+                    dtSS = PrintedSize(e.Graphics, "2", fTitle)                'Measure string
                     xt1 = xUpper + 0.1
                     yt1 = Lower - dtSS.Height / 2
-                    e.Graphics.DrawString("2", fTitle, MyBrush, xt1, yt1)
+                    PrintString(e.Graphics, "2", fTitle, MyBrush, xt1, yt1)
 
                 Case 4
                     'Filled circle dot symbol:
@@ -985,10 +985,10 @@ Public Class frmReflectTD
                     e.Graphics.FillEllipse(Brushes.Black, xCenter, yCenter, DotWidth, DotHeight)
 
                     'Next label it:
-                    dtSS = e.Graphics.MeasureString("3", fTitle)                'Measure string
+                    dtSS = PrintedSize(e.Graphics, "3", fTitle)                'Measure string
                     xt1 = xUpper + 0.1!
                     yt1 = Lower - dtSS.Height / 2
-                    e.Graphics.DrawString("3", fTitle, MyBrush, xt1, yt1)
+                    PrintString(e.Graphics, "3", fTitle, MyBrush, xt1, yt1)
 
                 Case 5
                     'Plus symbol:
@@ -1002,10 +1002,10 @@ Public Class frmReflectTD
                     e.Graphics.DrawLine(MyPen, xUpper - SmallDot, Lower, xUpper, Lower - SmallDot)
 
                     'Next label it:
-                    dtSS = e.Graphics.MeasureString("4", fTitle)                'Measure string
+                    dtSS = PrintedSize(e.Graphics, "4", fTitle)                'Measure string
                     xt1 = xUpper + 0.1!
                     yt1 = Lower - dtSS.Height / 2
-                    e.Graphics.DrawString("4", fTitle, MyBrush, xt1, yt1)
+                    PrintString(e.Graphics, "4", fTitle, MyBrush, xt1, yt1)
 
                 Case 6
                     'Triangle symbol:
@@ -1018,10 +1018,10 @@ Public Class frmReflectTD
                     e.Graphics.DrawLine(MyPen, xUpper + SmallDot, Lower, xUpper, Lower - SmallDot)
 
                     'Next label it:
-                    dtSS = e.Graphics.MeasureString("5", fTitle)                'Measure string
+                    dtSS = PrintedSize(e.Graphics, "5", fTitle)                'Measure string
                     xt1 = xUpper + 0.1!
                     yt1 = Lower - dtSS.Height / 2
-                    e.Graphics.DrawString("5", fTitle, MyBrush, xt1, yt1)
+                    PrintString(e.Graphics, "5", fTitle, MyBrush, xt1, yt1)
 
                 Case 7
                     'Diamond symbol:
@@ -1035,10 +1035,10 @@ Public Class frmReflectTD
                     e.Graphics.DrawLine(MyPen, xUpper + SmallDot, Lower, xUpper, Lower - SmallDot)
 
                     'Next label it:
-                    dtSS = e.Graphics.MeasureString("6", fTitle)                'Measure string
+                    dtSS = PrintedSize(e.Graphics, "6", fTitle)                'Measure string
                     xt1 = xUpper + 0.1!
                     yt1 = Lower - dtSS.Height / 2
-                    e.Graphics.DrawString("6", fTitle, MyBrush, xt1, yt1)
+                    PrintString(e.Graphics, "6", fTitle, MyBrush, xt1, yt1)
 
                 Case 8
                     'Bar symbol:
@@ -1050,10 +1050,10 @@ Public Class frmReflectTD
                     e.Graphics.DrawLine(MyPen, xUpper + SmallDot, Lower, xUpper, Lower - SmallDot)
 
                     'Next label it:
-                    dtSS = e.Graphics.MeasureString("7", fTitle)                'Measure string
+                    dtSS = PrintedSize(e.Graphics, "7", fTitle)                'Measure string
                     xt1 = xUpper + 0.1!
                     yt1 = Lower - dtSS.Height / 2
-                    e.Graphics.DrawString("7", fTitle, MyBrush, xt1, yt1)
+                    PrintString(e.Graphics, "7", fTitle, MyBrush, xt1, yt1)
 
                 Case 9
                     'Star symbol:
@@ -1065,10 +1065,10 @@ Public Class frmReflectTD
                     e.Graphics.DrawLine(MyPen, xUpper + SmallDot, Lower, xUpper, Lower - SmallDot)
 
                     'Next label it:
-                    dtSS = e.Graphics.MeasureString("8", fTitle)                'Measure string
+                    dtSS = PrintedSize(e.Graphics, "8", fTitle)                'Measure string
                     xt1 = xUpper + 0.1!
                     yt1 = Lower - dtSS.Height / 2
-                    e.Graphics.DrawString("8", fTitle, MyBrush, xt1, yt1)
+                    PrintString(e.Graphics, "8", fTitle, MyBrush, xt1, yt1)
 
                 Case 10
                     'Combined plus and star symbol:
@@ -1082,10 +1082,10 @@ Public Class frmReflectTD
                     e.Graphics.DrawLine(MyPen, xUpper + SmallDot, Lower, xUpper, Lower - SmallDot)
 
                     'Next label it:
-                    dtSS = e.Graphics.MeasureString("9", fTitle)                'Measure string
+                    dtSS = PrintedSize(e.Graphics, "9", fTitle)                'Measure string
                     xt1 = xUpper + 0.1!
                     yt1 = Lower - dtSS.Height / 2
-                    e.Graphics.DrawString("9", fTitle, MyBrush, xt1, yt1)
+                    PrintString(e.Graphics, "9", fTitle, MyBrush, xt1, yt1)
 
             End Select
         Next n

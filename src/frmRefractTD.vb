@@ -581,10 +581,10 @@ Public Class frmRefractTD
         End If
 
         Dim ttl As String = "Refraction Time-Distance Curve"
-        Dim sz As SizeF = e.Graphics.MeasureString(ttl, fnt)
+        Dim sz As SizeF = PrintedSize(e.Graphics, ttl, fnt)
         Dim px As Single = LMarg + ((pw - sz.Width) / 2)
         Dim py As Single = TMarg
-        e.Graphics.DrawString(ttl, fnt, Brushes.Black, px, py)
+        PrintString(e.Graphics, ttl, fnt, Brushes.Black, px, py)
 
         ' The plot box is centred across the printable width and starts two title-heights below
         ' the top margin.
@@ -606,32 +606,32 @@ Public Class frmRefractTD
             px = tx
             py = ty - (t * ytk)
             e.Graphics.DrawLine(pen0, px, py, px - a, py)
-            sz = e.Graphics.MeasureString(strTime, fnt12)
+            sz = PrintedSize(e.Graphics, strTime, fnt12)
             tx1 = px - sz.Width - a
             ty1 = py - (sz.Height / 2)
-            e.Graphics.DrawString(strTime, fnt12, New SolidBrush(Color.Black), tx1, ty1)
+            PrintString(e.Graphics, strTime, fnt12, New SolidBrush(Color.Black), tx1, ty1)
             px = tx + xAxisIn
             py = ty - (t * ytk)
             e.Graphics.DrawLine(pen0, px, py, px + a, py)
-            sz = e.Graphics.MeasureString(strTime, fnt12)
+            sz = PrintedSize(e.Graphics, strTime, fnt12)
             tx1 = px + a
             ty1 = py - (sz.Height / 2)
-            e.Graphics.DrawString(strTime, fnt12, New SolidBrush(Color.Black), tx1, ty1)
+            PrintString(e.Graphics, strTime, fnt12, New SolidBrush(Color.Black), tx1, ty1)
         Next t
 
         Dim i2 As Single = sz.Width
-        sz = e.Graphics.MeasureString("Time (ms)", FntTmp)
+        sz = PrintedSize(e.Graphics, "Time (ms)", FntTmp)
         tx1 = tx - (2 * a) - i2 - sz.Height
         ty1 = ty - ((yAxisIn - sz.Width) / 2)
         e.Graphics.TranslateTransform(tx1, ty1)
         e.Graphics.RotateTransform(270)
-        e.Graphics.DrawString("Time (ms)", FntTmp, New SolidBrush(Color.Black), 0, 0)
+        PrintString(e.Graphics, "Time (ms)", FntTmp, New SolidBrush(Color.Black), 0, 0)
         tx1 = tx + xAxisIn + (2 * a) + i2 + sz.Height
         ty1 = ty - ((yAxisIn + sz.Width) / 2)
         e.Graphics.ResetTransform()
         e.Graphics.TranslateTransform(tx1, ty1)
         e.Graphics.RotateTransform(90)
-        e.Graphics.DrawString("Time (ms)", FntTmp, New SolidBrush(Color.Black), 0, 0)
+        PrintString(e.Graphics, "Time (ms)", FntTmp, New SolidBrush(Color.Black), 0, 0)
         e.Graphics.ResetTransform()
 
         bns = 10
@@ -644,15 +644,15 @@ Public Class frmRefractTD
             ' The labels reuse DistScale from the screen axis, so the printed and on-screen
             ' distance ticks agree.
             strTime = Format(d * DistScale, "###0.0")
-            sz = e.Graphics.MeasureString(strTime, fnt12)
+            sz = PrintedSize(e.Graphics, strTime, fnt12)
             tx1 = px - (sz.Width / 2)
             ty1 = ty + a + (sz.Height * 0.25)
-            e.Graphics.DrawString(strTime, fnt12, New SolidBrush(Color.Black), tx1, ty1)
+            PrintString(e.Graphics, strTime, fnt12, New SolidBrush(Color.Black), tx1, ty1)
         Next d
-        sz = e.Graphics.MeasureString(xTitle, FntTmp)
+        sz = PrintedSize(e.Graphics, xTitle, FntTmp)
         tx1 = tx + ((xAxisIn - sz.Width) / 2)
         ty1 = ty + (1.5 * sz.Height)
-        e.Graphics.DrawString(xTitle, FntTmp, New SolidBrush(Color.Black), tx1, ty1)
+        PrintString(e.Graphics, xTitle, FntTmp, New SolidBrush(Color.Black), tx1, ty1)
 
         Dim GeoWidth As Single = 0.05
         Dim GeoHeight As Single = 0.05
@@ -709,18 +709,18 @@ Public Class frmRefractTD
         x1 = tx + (xAxisIn * 0.7)
         e.Graphics.DrawLine(pen2, x0, y0, x1, y0)
         tx1 = x1 + 0.1
-        sz = e.Graphics.MeasureString("Critical Distance", fnt12)
+        sz = PrintedSize(e.Graphics, "Critical Distance", fnt12)
         ty1 = y0 - (sz.Height / 2)
-        e.Graphics.DrawString("Critical Distance", fnt12, _
+        PrintString(e.Graphics, "Critical Distance", fnt12, _
                               New SolidBrush(Color.Black), tx1, ty1)
         x0 = tx + (xAxisIn * 0.6)
         y0 = ty - (yAxisIn * 0.1)
         x1 = tx + (xAxisIn * 0.7)
         e.Graphics.DrawLine(pen1, x0, y0, x1, y0)
         tx1 = x1 + 0.1
-        sz = e.Graphics.MeasureString("Intercept Time", fnt12)
+        sz = PrintedSize(e.Graphics, "Intercept Time", fnt12)
         ty1 = y0 - (sz.Height / 2)
-        e.Graphics.DrawString("Intercept Time", fnt12, _
+        PrintString(e.Graphics, "Intercept Time", fnt12, _
                               New SolidBrush(Color.Black), tx1, ty1)
 
         If PrntTDOnly Then
