@@ -321,14 +321,19 @@ Public Class frmMain
         End If
 
         NumLines = CInt(PrintHeight / MyFont.Height)
-        Dim PrintRectangle As New RectangleF(MarginLeft, MarginTop, PrintWidth, PrintHeight)
+        ' The page is laid out in points, as Mono's libgdiplus lays out text on a printed page
+        ' whatever the page unit, and at PrintTextScale; the settings are in hundredths of an inch.
+        Dim PerUnit As Single = 0.72! / PrintTextScale
+        e.Graphics.PageUnit = GraphicsUnit.Point
+        e.Graphics.Transform = New Drawing2D.Matrix(PrintTextScale, 0, 0, PrintTextScale, 0, 0)
+        Dim PrintRectangle As New RectangleF(MarginLeft * PerUnit, MarginTop * PerUnit, PrintWidth * PerUnit, PrintHeight * PerUnit)
 
         Dim PrintFormat As New StringFormat(StringFormatFlags.LineLimit)
 
         ' With LineLimit, MeasureString puts into NumChars the number of characters that fit in
         ' whole lines on this page, and into NumLines the lines filled. Mid is 1-based, so
         ' NumCharsPrinted + 1 is the first character not yet printed.
-        e.Graphics.MeasureString(Mid(TextToPrint, NumCharsPrinted + 1), MyFont, New SizeF(PrintWidth, PrintHeight), PrintFormat, NumChars, NumLines)
+        e.Graphics.MeasureString(Mid(TextToPrint, NumCharsPrinted + 1), MyFont, New SizeF(PrintWidth * PerUnit, PrintHeight * PerUnit), PrintFormat, NumChars, NumLines)
         e.Graphics.DrawString(Mid(TextToPrint, NumCharsPrinted + 1), MyFont, Brushes.Black, PrintRectangle, PrintFormat)
 
         ' For example, with 3000 characters and 1200 fitting per page, the running count goes
