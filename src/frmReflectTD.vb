@@ -756,11 +756,13 @@ Public Class frmReflectTD
         Lower = ySpacing + 1.25! * dtSS.Height
         PrintString(e.Graphics, xTitle, fMed, New SolidBrush(Color.Black), Upper, Lower)
 
-        'Draw the timewise scale and label it (just as for the distance scale):
-        Dim UnitTime As Single = yAxisIn / nMax    'Inches per unit time
+        'Draw the timewise scale and label it (just as for the distance scale), with the
+        'tics of the screen's time axis, which ends at MaxTime:
+        Dim nTime As Integer = CInt(MaxTime / TimeScale)
+        Dim UnitTime As Single = yAxisIn / nTime   'Inches per unit time
         Dim ztSS As SizeF
         Dim xt1, yt1 As Single
-        For j = 0 To nMax
+        For j = 0 To nTime
             dtAxis = Format((TimeScale * j), "###0.0")
             xSpacing = xAxis
             ySpacing = yAxis - j * UnitTime
