@@ -214,11 +214,11 @@ Module SynSeisMod
     ''' page unit also under Mono, where the position given to DrawString would be taken in points.
     ''' </summary>
     Public Sub PrintString(ByVal g As Graphics, ByVal text As String, ByVal font As Font, ByVal brush As Brush, ByVal x As Single, ByVal y As Single)
+        Dim State As Drawing2D.GraphicsState = g.Save()
         g.TranslateTransform(x, y)
         g.ScaleTransform(PrintTextScale, PrintTextScale)
         g.DrawString(text, font, brush, 0, 0)
-        g.ScaleTransform(1 / PrintTextScale, 1 / PrintTextScale)
-        g.TranslateTransform(-x, -y)
+        g.Restore(State)
     End Sub
 
     ''' <summary>
