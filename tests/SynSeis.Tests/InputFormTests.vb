@@ -55,6 +55,29 @@ Public Class InputFormTests
     End Sub
 
     <Fact>
+    Public Sub VariableSpacingAddsTheIntervalsFromTheShotOffset()
+        PrevData = False
+        Using Dlg As New frmInput
+            Dlg.Show()
+            EnterLayers(Dlg, False, {"10"}, {"1000", "2000"})
+            Dlg.optVar.Checked = True
+            Dim i As Integer
+            For i = 0 To 11
+                Dlg.sprdInterval1.Sheets(0).Cells(0, i).Value = CDbl(i + 1)
+            Next i
+            For i = 0 To 10
+                Dlg.sprdInterval2.Sheets(0).Cells(0, i).Value = CDbl(i + 13)
+            Next i
+            Dlg.editOffset.Text = "5"
+            Dlg.cmdCompTime.PerformClick()
+            Dlg.cmdAccept.PerformClick()
+        End Using
+        ' Geophone 24 lies 1 + 2 + ... + 23 = 276 beyond the 5 ft offset.
+        Assert.Equal({"V", "5", "6", "8", "281"}, {Project.SpacType, CStr(Project.GeoSpacing(1)), CStr(Project.GeoSpacing(2)), CStr(Project.GeoSpacing(3)), CStr(Project.GeoSpacing(24))})
+        Assert.Equal(23.0F, Project.VarSpac(23))
+    End Sub
+
+    <Fact>
     Public Sub DepthsAreTurnedIntoThicknessesAndMustNotRise()
         PrevData = False
         Using Dlg As New frmInput

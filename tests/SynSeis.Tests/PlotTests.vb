@@ -26,7 +26,7 @@ Public Class PlotTests
     <Fact>
     Public Sub SeismogramPlacesEachWaveletAtItsArrivalLessTheDelay()
         Load(TwoInterfaces)
-        Dim Plain(), Delayed() As Integer
+        Dim Plain() As Integer = Nothing, Delayed() As Integer
         Using Main As New frmMain, Windows As New Modals(Sub(f)
                                                              Plain = Draw(DirectCast(f, frmPltSeis), "0")
                                                              f.Close()

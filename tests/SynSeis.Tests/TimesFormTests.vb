@@ -9,7 +9,7 @@ Public Class TimesFormTests
     Private Shared Function ReadTimes(ByVal sheet As List(Of Object())) As Action(Of Form)
         Return Sub(f)
                    Dim Times As FarPoint.Win.Spread.FpSpread = f.Controls.OfType(Of FarPoint.Win.Spread.FpSpread).Single
-                   Dim r, c As Integer
+                   Dim r As Integer
                    sheet.Add({f.Text, Times.Sheets(0).RowCount, Times.Sheets(0).ColumnCount})
                    For r = 0 To Times.Sheets(0).RowCount - 1
                        sheet.Add(Enumerable.Range(0, Times.Sheets(0).ColumnCount).Select(Function(i) Times.Sheets(0).Cells(r, i).Value).ToArray)
