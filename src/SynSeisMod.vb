@@ -207,16 +207,22 @@ Module SynSeisMod
     ''' sizes its fonts for the display's pixels, so that text comes out DpiX / 72 times too large.
     ''' Text drawn at this scale comes out at its size; it is 1 where text follows the page unit.
     ''' </summary>
-    Public ReadOnly PrintTextScale As Single = If(Type.GetType("Mono.Runtime") Is Nothing, 1, 72 / Graphics.FromHwnd(IntPtr.Zero).DpiX)
+    Public Function PrintTextScale() As Single
+        If Type.GetType("Mono.Runtime") Is Nothing Then Return 1
+        Using Screen As Graphics = Graphics.FromHwnd(IntPtr.Zero)
+            Return 72 / Screen.DpiX
+        End Using
+    End Function
 
     ''' <summary>
     ''' DrawString for the print routines, which work in inches. A translation moves text in the
     ''' page unit also under Mono, where the position given to DrawString would be taken in points.
     ''' </summary>
     Public Sub PrintString(ByVal g As Graphics, ByVal text As String, ByVal font As Font, ByVal brush As Brush, ByVal x As Single, ByVal y As Single)
+        Dim Scale As Single = PrintTextScale()
         Dim State As Drawing2D.GraphicsState = g.Save()
         g.TranslateTransform(x, y)
-        g.ScaleTransform(PrintTextScale, PrintTextScale)
+        g.ScaleTransform(Scale, Scale)
         g.DrawString(text, font, brush, 0, 0)
         g.Restore(State)
     End Sub
@@ -227,7 +233,7 @@ Module SynSeisMod
     Public Function PrintedSize(ByVal g As Graphics, ByVal text As String, ByVal font As Font) As SizeF
         Dim Size As SizeF = g.MeasureString(text, font)
         If Type.GetType("Mono.Runtime") Is Nothing Then Return Size
-        Return New SizeF(Size.Width * PrintTextScale / 72, Size.Height * PrintTextScale / 72)
+        Return New SizeF(Size.Width * PrintTextScale() / 72, Size.Height * PrintTextScale() / 72)
     End Function
 
     Public Sub Compute_Reflection_Times(ByVal V() As Single, ByVal Thk() As Single, ByVal nLay As Integer, ByVal Spacing() As Single, ByRef ReflTimes(,) As Single)

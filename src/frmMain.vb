@@ -323,9 +323,10 @@ Public Class frmMain
         NumLines = CInt(PrintHeight / MyFont.Height)
         ' The page is laid out in points, as Mono's libgdiplus lays out text on a printed page
         ' whatever the page unit, and at PrintTextScale; the settings are in hundredths of an inch.
-        Dim PerUnit As Single = 0.72! / PrintTextScale
+        Dim Scale As Single = PrintTextScale()
+        Dim PerUnit As Single = 0.72! / Scale
         e.Graphics.PageUnit = GraphicsUnit.Point
-        e.Graphics.Transform = New Drawing2D.Matrix(PrintTextScale, 0, 0, PrintTextScale, 0, 0)
+        e.Graphics.Transform = New Drawing2D.Matrix(Scale, 0, 0, Scale, 0, 0)
         Dim PrintRectangle As New RectangleF(MarginLeft * PerUnit, MarginTop * PerUnit, PrintWidth * PerUnit, PrintHeight * PerUnit)
 
         Dim PrintFormat As New StringFormat(StringFormatFlags.LineLimit)
