@@ -221,6 +221,8 @@ Public Class frmInput
     End Sub
 
     Private Sub cmdCompTime_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdCompTime.Click
+        ' A flag left set by an earlier step, such as the depth check, must not stop this run.
+        ChkErr = 0
         ' nSpacType stays empty until a spacing option is checked, so a run stops here before
         ' either is chosen.
         If nSpacType <> "C" And nSpacType <> "V" Then

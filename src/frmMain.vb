@@ -286,7 +286,7 @@ Public Class frmMain
         Catch ex As Exception
             FileClose(FileID)                                           'close file if error
             MessageBox.Show("Write to file operation failed!" & vbCrLf & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
-            ' ChkErr is the shared error flag. Callers that test it set it back to 0.
+            ' ChkErr is the shared error flag. The runs that test it clear it when they start.
             ChkErr = 1
 
         End Try
@@ -368,6 +368,8 @@ Public Class frmMain
 
         Try
 
+            ' A flag left set by an earlier operation must not stop this read.
+            ChkErr = 0
             nRefract = False
             FileID = FreeFile()             'gets the first available file handle
 

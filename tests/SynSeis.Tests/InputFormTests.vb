@@ -94,8 +94,12 @@ Public Class InputFormTests
             EnterLayers(Dlg, True, {"30", "10"}, {"1000", "2000", "3000"})
             Assert.Equal({"Data Input Error: An invalid Depth for layer 1 has been entered!"}, Boxes.Seen.ToArray)
             Assert.False(Dlg.cmdCompTime.Enabled)
+
+            ' Once the depths are corrected, the first Compute Times fills the result sheets.
+            EnterLayers(Dlg, True, {"10", "30"}, {"1000", "2000", "3000"})
+            EnterSpacingAndCompute(Dlg)
+            Assert.Equal(27.32, CDbl(Dlg.sprdResults.Sheets(0).Cells(1, 2).Value), 2)
         End Using
-        ChkErr = 0
     End Sub
 
     <Fact>

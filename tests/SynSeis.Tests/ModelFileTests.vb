@@ -46,6 +46,18 @@ Public Class ModelFileTests
     End Sub
 
     <Fact>
+    Public Sub OpenAfterACancelledEditReadsTheFile()
+        Load(TwoInterfaces)
+        Dim FileName As String = Path.GetTempFileName
+        File.WriteAllText(FileName, TwoInterfaces)
+        Using Main As New frmMain, Boxes As New Modals(Sub(f) DirectCast(f, frmInput).cmdCancel.PerformClick(), Modals.Press(DialogResult.Yes))
+            Main.mnuViewEdit.PerformClick()
+            Main.ReadFile(FileName)
+            Assert.Equal(": File contents read successfully.  Continue with analysis.", Boxes.Seen.Last)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub SaveWritesTheModelThatOpenReadsBack()
         ' Variable spacing: geophone intervals 1, 2, 3 ... 23 ft.
         Dim Text As String = """Spaced""" & vbCrLf & """M"",""V"",1" & vbCrLf & "1500,12.5" & vbCrLf & "2500" & vbCrLf & "5" & vbCrLf & String.Join(vbCrLf, Enumerable.Range(1, 23)) & vbCrLf
