@@ -165,10 +165,8 @@ Public Class frmMain
 
             StatusBar.Text = "Exit the application"
 
-            If MessageBox.Show("Do you want to quit the program?", "End Program", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes Then
-                Me.Close()              'exit program if yes
-                End
-            End If
+            ' frmMain_Closing asks whether to quit and ends the program on Yes.
+            Me.Close()
 
 
         ElseIf sender Is mnuShowTimesRefraction Then
