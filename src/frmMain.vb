@@ -228,7 +228,7 @@ Public Class frmMain
             StatusBar.Text = "About window"
 
             Dim Dlg As New frmAbout                         'calls form that shows background info
-            Dlg.Show()
+            Dlg.Show(Me)
             StatusBar.Text = "Select a menu item"
 
 
@@ -237,7 +237,7 @@ Public Class frmMain
             StatusBar.Text = "Verson window"
 
             Dim Dlg As New frmVersion                       ' calls form that shows versions info
-            Dlg.Show()
+            Dlg.Show(Me)
             StatusBar.Text = "Select a menu item"
 
 

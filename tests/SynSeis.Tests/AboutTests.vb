@@ -5,23 +5,30 @@ Public Class AboutTests
 
     <Fact>
     Public Sub BackgroundDescribesTheProgramAndItsAssumptions()
-        Using Dlg As New frmAbout
-            Dlg.Show()
-            ' The text is written when the window manager activates the window.
-            Dim Waited As Stopwatch = Stopwatch.StartNew
-            Do While Dlg.TxtAbout.Text = "" AndAlso Waited.ElapsedMilliseconds < 5000
-                Application.DoEvents()
-                Threading.Thread.Sleep(20)
-            Loop
-            Assert.Contains("Model Assumptions:", Dlg.TxtAbout.Text)
+        Using Main As New frmMain
+            Main.Show()
+            Main.mnuAboutBackground.PerformClick()
+            ' The main window owns the About windows, which keeps them in front of it.
+            Using Dlg As frmAbout = Main.OwnedForms.OfType(Of frmAbout).Single
+                ' The text is written when the window manager activates the window.
+                Dim Waited As Stopwatch = Stopwatch.StartNew
+                Do While Dlg.TxtAbout.Text = "" AndAlso Waited.ElapsedMilliseconds < 5000
+                    Application.DoEvents()
+                    Threading.Thread.Sleep(20)
+                Loop
+                Assert.Contains("Model Assumptions:", Dlg.TxtAbout.Text)
+            End Using
         End Using
     End Sub
 
     <Fact>
     Public Sub VersionShowsTheBuiltProgram()
-        Using Dlg As New frmVersion
-            Dlg.Show()
-            Assert.Equal({"SynSeis", "Version " & GetType(frmVersion).Assembly.GetName.Version.ToString}, {Dlg.lblName.Text, Dlg.lblVersion.Text})
+        Using Main As New frmMain
+            Main.Show()
+            Main.mnuAboutVersion.PerformClick()
+            Using Dlg As frmVersion = Main.OwnedForms.OfType(Of frmVersion).Single
+                Assert.Equal({"SynSeis", "Version " & GetType(frmVersion).Assembly.GetName.Version.ToString}, {Dlg.lblName.Text, Dlg.lblVersion.Text})
+            End Using
         End Using
     End Sub
 
