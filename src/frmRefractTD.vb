@@ -36,6 +36,13 @@ Public Class frmRefractTD
                                             Color.Black}
 
     Private Sub frmRefractTD_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        ' After an accepted velocity inversion no refraction times were computed, so nothing is
+        ' plotted: setting DialogResult ends the dialog before it is shown.
+        If Project.NoRefract Then
+            MessageBox.Show("VELOCITY INVERSION; REFRACTION times have not been computed for this model, so a refraction time-distance curve can not be plotted.", "Warning", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            Me.DialogResult = DialogResult.Cancel
+            Exit Sub
+        End If
         Me.Text = "Refraction Time-Distance Curve: " & Project.Title
         ' Three panels each take a quarter of the status bar width. The fourth takes the
         ' remainder, so the four together span the client width.

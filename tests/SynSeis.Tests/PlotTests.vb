@@ -129,6 +129,17 @@ Public Class PlotTests
     End Sub
 
     <Fact>
+    Public Sub RefractionCurveOfAnInversionTellsThatItHasNoTimes()
+        Load(TwoInterfaces)
+        Load(Inverted, Modals.Press(DialogResult.Yes))
+        Using Main As New frmMain, Boxes As New Modals()
+            Main.mnuPlotRefractionCurve.PerformClick()
+            ' The curve's window counts as open while its Load shows the message; it is never drawn.
+            Assert.StartsWith("Warning: VELOCITY INVERSION; REFRACTION times have not been computed", Boxes.Seen.Last)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub ReflectionCurveTellsTheDirectWaveFromTheReflections()
         Load(TwoInterfaces)
         Dim Shown As New List(Of String)
