@@ -248,13 +248,13 @@ Public Class frmRefractTD
                 Vn1 = Project.Vel(i + 1)
                 Vj = Project.Vel(i - 1)
                 V1 = Project.Vel(i)
-                ' Term3 depends only on the velocities either side of interface i. It is computed
-                ' before the loop reuses V1 for each overlying layer.
+                ' Term3 depends only on the velocities either side of interface i. V1 stays the
+                ' velocity of layer i through the sum over the overlying layers, since the crossover
+                ' is where the head waves of layers i and i+1 meet.
                 Term3 = 2 * Math.Sqrt((Vn1 + V1) / (Vn1 - V1))
                 For j = 2 To i
                     Thk = Project.Thick(j - 1)
                     Vj = Project.Vel(j - 1)
-                    V1 = Project.Vel(j)
                     Term2 = Term2 + ((Thk * (V1 * Math.Sqrt((Vn1 * Vn1) - (Vj * Vj)) - _
                                     Vn1 * (Math.Sqrt((V1 * V1) - (Vj * Vj))))) / _
                                     (Vj * Math.Sqrt((Vn1 * Vn1) - (V1 * V1))))

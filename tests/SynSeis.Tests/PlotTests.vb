@@ -4,6 +4,12 @@
 ''' </summary>
 Public Class PlotTests
 
+    ''' <summary>
+    ''' Three interfaces 5, 10 and 15 m thick, velocities 500, 1500, 2500 and 4000 m/s; shot offset
+    ''' and geophone interval 5 m.
+    ''' </summary>
+    Private Const ThreeInterfaces As String = """Three""" & vbCrLf & """M"",""C"",3" & vbCrLf & "500,5" & vbCrLf & "1500,10" & vbCrLf & "2500,15" & vbCrLf & "4000" & vbCrLf & "5" & vbCrLf & "5" & vbCrLf
+
     Private Shared Sub RightClick(ByVal target As Control, ByVal x As Single, ByVal y As Single)
         GetType(Control).GetMethod("OnMouseDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(target, {New MouseEventArgs(MouseButtons.Right, 1, CInt(x), CInt(y), 0)})
     End Sub
@@ -136,6 +142,18 @@ Public Class PlotTests
             Main.mnuPlotRefractionCurve.PerformClick()
             ' The curve's window counts as open while its Load shows the message; it is never drawn.
             Assert.StartsWith("Warning: VELOCITY INVERSION; REFRACTION times have not been computed", Boxes.Seen.Last)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub RefractionCurveBendsWhereTheHeadWavesCross()
+        Load(ThreeInterfaces)
+        Using Dlg As New frmRefractTD
+            CallPrivate(Dlg, "CrossOver")
+            Dim Xcross() As Single = DirectCast(PrivateField(Dlg, "Xcross"), Single())
+            ' The head waves of layers i and i+1 meet at (intercept(i+1) - intercept(i)) / (1/Vi - 1/Vi+1).
+            Assert.Equal({14.14, 42.77, 75.39}, Xcross.Skip(1).Take(3).Select(Function(x) Math.Round(CDbl(x), 2)).ToArray)
+            Assert.Equal(60.42, CDbl(DirectCast(PrivateField(Dlg, "Tcross"), Single())(3)), 2)
         End Using
     End Sub
 
