@@ -326,8 +326,11 @@ Public Class frmReflectTD
 
         'This function examines the layer arrival time data and returns the maximum value.
         'Its value should be slightly greater than that value, to accomondate all points:
-        Dim MaxTime As Single = Project.RFL_Times(24, 1)  'Max time occurs on the 24th geophone
-        'and the first layer (direct waves):
+        Dim MaxTime As Single = Project.RFL_Times(24, 1)  'Max time occurs on the 24th geophone,
+        'on the direct wave or on one of the reflections plotted beside it:
+        For nLayer As Integer = 2 To Project.Layers
+            If Project.RFL_Times(24, nLayer) > MaxTime Then MaxTime = Project.RFL_Times(24, nLayer)
+        Next nLayer
 
         If MaxTime <= 10.0! Then
             ' Rounds up to the next whole unit above the value: 7.3 gives 8, and exactly 10 gives

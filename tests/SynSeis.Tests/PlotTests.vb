@@ -10,6 +10,12 @@ Public Class PlotTests
     ''' </summary>
     Private Const ThreeInterfaces As String = """Three""" & vbCrLf & """M"",""C"",3" & vbCrLf & "500,5" & vbCrLf & "1500,10" & vbCrLf & "2500,15" & vbCrLf & "4000" & vbCrLf & "5" & vbCrLf & "5" & vbCrLf
 
+    ''' <summary>
+    ''' Layers 50 and 100 ft thick over a short spread (geophones every 2 ft from 2 ft): the
+    ''' reflections, at 100 to 192 ms, come long after the direct wave, which ends at 48 ms.
+    ''' </summary>
+    Private Const DeepReflectors As String = """Deep""" & vbCrLf & """E"",""C"",2" & vbCrLf & "1000,50" & vbCrLf & "2000,100" & vbCrLf & "3000" & vbCrLf & "2" & vbCrLf & "2" & vbCrLf
+
     Private Shared Sub RightClick(ByVal target As Control, ByVal x As Single, ByVal y As Single)
         GetType(Control).GetMethod("OnMouseDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(target, {New MouseEventArgs(MouseButtons.Right, 1, CInt(x), CInt(y), 0)})
     End Sub
@@ -154,6 +160,18 @@ Public Class PlotTests
             ' The head waves of layers i and i+1 meet at (intercept(i+1) - intercept(i)) / (1/Vi - 1/Vi+1).
             Assert.Equal({14.14, 42.77, 75.39}, Xcross.Skip(1).Take(3).Select(Function(x) Math.Round(CDbl(x), 2)).ToArray)
             Assert.Equal(60.42, CDbl(DirectCast(PrivateField(Dlg, "Tcross"), Single())(3)), 2)
+        End Using
+    End Sub
+
+    <Theory>
+    <InlineData(TwoInterfaces, 300)>
+    <InlineData(DeepReflectors, 220)>
+    Public Sub ReflectionCurveTimeAxisReachesPastTheLatestArrival(ByVal model As String, ByVal axisTop As Single)
+        Load(model)
+        Using Dlg As New frmReflectTD
+            Dlg.Show()
+            Dlg.Refresh()
+            Assert.Equal(axisTop, DirectCast(PrivateField(Dlg, "MaxTime"), Single))
         End Using
     End Sub
 
