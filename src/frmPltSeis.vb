@@ -676,7 +676,8 @@ PrntyAxis:
             MessageBox.Show(strMessage, "Warning", MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
         End If
-        SweepTime = CSng(editSweep.Text) : DelayTime = CSng(editDelay.Text)
+        ' Val reads the boxes as the checks above do, so an empty delay is 0.
+        SweepTime = Val(editSweep.Text) : DelayTime = Val(editDelay.Text)
         Me.Cursor = Cursors.WaitCursor
         ' DrawTimeAxis must run first. It sets IncNum, which PrntSeismogram and RefreshForm both
         ' rely on, and it clears the old axes from the form.

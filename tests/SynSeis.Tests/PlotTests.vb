@@ -48,6 +48,8 @@ Public Class PlotTests
         Using Dlg As New frmPltSeis
             Dlg.Show()
             Delayed = Draw(Dlg, "5")
+            ' An empty delay box draws as no delay.
+            Assert.Equal(Plain, Draw(Dlg, ""))
         End Using
         ' The direct wave reaches geophone 1 at 10 ms: sample Int(width * (10 - delay) / 300) + 2.
         Assert.Equal(Int(Plain(1) * 10 / 300) + 2, Plain(0))
