@@ -907,6 +907,8 @@ PrntyAxis:
             PrintDialog.PrinterSettings = New System.Drawing.Printing.PrinterSettings()
             Result = PrintDialog.ShowDialog()
             If Result = Windows.Forms.DialogResult.OK Then
+                ' The document prints on the printer and with the options picked in the dialog.
+                PrintDoc.PrinterSettings = PrintDialog.PrinterSettings
                 ' PrintPage never sets HasMorePages, so output is always a single page.
                 PrintDoc.Print()
             ElseIf Result = Windows.Forms.DialogResult.Cancel Then

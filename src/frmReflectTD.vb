@@ -207,6 +207,8 @@ Public Class frmReflectTD
             PrintDialog.PrinterSettings = New System.Drawing.Printing.PrinterSettings
             prntRes = PrintDialog.ShowDialog
             If prntRes = DialogResult.OK Then
+                ' The document prints on the printer and with the options picked in the dialog.
+                PrintDoc.PrinterSettings = PrintDialog.PrinterSettings
                 ' Print raises PrintPage, which draws through PrntTDgraf using the scales and
                 ' titles left by the last screen paint.
                 PrintDoc.Print()

@@ -139,6 +139,8 @@ Public Class frmRefractTD
 
             Result = PrintDialog.ShowDialog()
             If Result = Windows.Forms.DialogResult.OK Then
+                ' The document prints on the printer and with the options picked in the dialog.
+                PrintDoc.PrinterSettings = PrintDialog.PrinterSettings
                 PrintDoc.Print()
             ElseIf Result = Windows.Forms.DialogResult.Cancel Then
                 Exit Sub

@@ -16,6 +16,18 @@ Public Class PlotTests
     ''' </summary>
     Private Const DeepReflectors As String = """Deep""" & vbCrLf & """E"",""C"",2" & vbCrLf & "1000,50" & vbCrLf & "2000,100" & vbCrLf & "3000" & vbCrLf & "2" & vbCrLf & "2" & vbCrLf
 
+    ''' <summary>
+    ''' Answers the print dialog as a user who asks for two copies; the document is drawn into a
+    ''' preview, not printed.
+    ''' </summary>
+    Private Shared Function TwoCopies(ByVal document As Printing.PrintDocument) As Action(Of Form)
+        document.PrintController = New Printing.PreviewPrintController
+        Return Sub(f)
+                   f.Controls.OfType(Of GroupBox).Single(Function(g) g.Text = "Copies").Controls.OfType(Of NumericUpDown).Single.Value = 2
+                   DirectCast(f.AcceptButton, Button).PerformClick()
+               End Sub
+    End Function
+
     Private Shared Sub RightClick(ByVal target As Control, ByVal x As Single, ByVal y As Single)
         GetType(Control).GetMethod("OnMouseDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(target, {New MouseEventArgs(MouseButtons.Right, 1, CInt(x), CInt(y), 0)})
     End Sub
@@ -88,14 +100,16 @@ Public Class PlotTests
             End Using
             Assert.Equal(0, ChkErr)
 
-            ' With the short report the axes are fixed, and the printer is asked for next.
+            ' With the short report the axes are fixed, and the printer is asked for next; the
+            ' print takes the dialog's choices.
             xAxisIn = 8
             Dlg.optSeisShortRept.Checked = True
-            Using Boxes As New Modals()
+            Using Boxes As New Modals(TwoCopies(Dlg.PrintDoc))
                 Dlg.cmdPrint.PerformClick()
                 Assert.Single(Boxes.Seen)
             End Using
             Assert.Equal({5.5F, 3.5F}, {xAxisIn, yAxisIn})
+            Assert.Equal(2, Dlg.PrintDoc.PrinterSettings.Copies)
         End Using
     End Sub
 
@@ -197,37 +211,43 @@ Public Class PlotTests
         Assert.Equal({"  Direct Wave Arrival", "  Interface No: 2", "  Arrival Time: " & Format(Project.RFL_Times(24, 3), "#,##0.0") & " msec"}, Shown.ToArray)
     End Sub
 
-    <Fact>
-    Public Sub CurvePrintOffersTheCurveAloneOrWithTheModelOrNothing()
+    <Theory>
+    <InlineData(GetType(frmRefractTD))>
+    <InlineData(GetType(frmReflectTD))>
+    Public Sub CurvePrintOffersTheCurveAloneOrWithTheModelOrNothing(ByVal curve As Type)
         Load(TwoInterfaces)
         Dim Pick As Func(Of Boolean, Action(Of Form)) = Function(alone) Sub(f)
                                                                           DirectCast(f, frmSelPrnt).optTDInfo.Checked = Not alone
                                                                           DirectCast(f, frmSelPrnt).cmdAccept.PerformClick()
                                                                       End Sub
-        Using Dlg As New frmRefractTD
-            Dlg.Show()
+        Using Window As Form = DirectCast(Activator.CreateInstance(curve), Form)
+            Dim Print As Button = DirectCast(Window.Controls.Find("cmdPrint", True).Single, Button)
+            Dim Document As Printing.PrintDocument = If(TypeOf Window Is frmReflectTD, DirectCast(Window, frmReflectTD).PrintDoc, DirectCast(Window, frmRefractTD).PrintDoc)
+            Window.Show()
             Using Boxes As New Modals(Sub(f) DirectCast(f, frmSelPrnt).cmdCancel.PerformClick())
-                Dlg.cmdPrint.PerformClick()
+                Print.PerformClick()
                 Assert.Single(Boxes.Seen)
             End Using
             Assert.Equal(0, ChkErr)
 
             ' The curve alone asks for the axis lengths first; cancelling them stops the print.
             Using Boxes As New Modals(Pick(True), Sub(f) DirectCast(f, frmAxesDim).cmdCancel.PerformClick())
-                Dlg.cmdPrint.PerformClick()
+                Print.PerformClick()
                 Assert.Equal(2, Boxes.Seen.Count)
                 Assert.StartsWith("Select X and Y Axes Dimensions", Boxes.Seen(1))
             End Using
             Assert.True(PrntTDOnly)
             Assert.Equal(0, ChkErr)
 
-            ' With the model information the axes are fixed, and the printer is asked for next.
-            Using Boxes As New Modals(Pick(False))
-                Dlg.cmdPrint.PerformClick()
+            ' With the model information the axes are fixed, and the printer is asked for next; the
+            ' print takes the dialog's choices.
+            Using Boxes As New Modals(Pick(False), TwoCopies(Document))
+                Print.PerformClick()
                 Assert.Equal(2, Boxes.Seen.Count)
             End Using
             Assert.False(PrntTDOnly)
             Assert.Equal({4.75F, 3.25F}, {xAxisIn, yAxisIn})
+            Assert.Equal(2, Document.PrinterSettings.Copies)
         End Using
     End Sub
 
