@@ -46,6 +46,8 @@ Public Class frmInput
             txtProjTitle.Text = Project.Title
             ' The combo counts interfaces, which is one less than layers.
             comLayers.Text = (nLayers - 1).ToString
+            ' The layer handler that this runs clears the spacing type; the model keeps its own.
+            nSpacType = Project.SpacType
             frameUnits.Enabled = True
 
             ' Checking optEng or optMet runs its handler, which disables the layer grid, unchecks
@@ -204,6 +206,8 @@ Public Class frmInput
 
         optConst.Checked = False
         optVar.Checked = False
+        ' Neither option is checked now, so Compute and Accept must ask for one again.
+        nSpacType = ""
 
         editGeoInt.Text = ""
         editOffset.Text = ""

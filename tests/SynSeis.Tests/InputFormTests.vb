@@ -78,6 +78,22 @@ Public Class InputFormTests
     End Sub
 
     <Fact>
+    Public Sub ANewLayerCountAsksForTheSpacingAgain()
+        PrevData = False
+        Using Dlg As New frmInput, Boxes As New Modals()
+            Dlg.Show()
+            EnterLayers(Dlg, False, {"10"}, {"1000", "2000"})
+            Dlg.optConst.Checked = True
+            EnterLayers(Dlg, False, {"10", "20"}, {"1000", "2000", "3000"})
+            Dlg.editGeoInt.Text = "10"
+            Dlg.editOffset.Text = "10"
+            Dlg.cmdCompTime.PerformClick()
+            Assert.Equal({"Data Input Error: GEOPHONE INTERVAL has not been defined!"}, Boxes.Seen.ToArray)
+            Assert.False(Dlg.cmdAccept.Enabled)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub DepthsAreTurnedIntoThicknessesAndMustNotRise()
         PrevData = False
         Using Dlg As New frmInput
