@@ -647,6 +647,8 @@ PrntyAxis:
 
     Private Sub cmdDraw_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdDraw.Click
         Dim strMessage As String
+        ' A flag left set by an earlier step, such as a failed save, must not stop this draw.
+        ChkErr = 0
         ' Check for the wavelets to be displayed on screen                                  
         If RefrType = False And ReflType = False Then
             strMessage = "Type of analysis has not be selected!"

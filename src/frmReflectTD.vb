@@ -153,6 +153,8 @@ Public Class frmReflectTD
                         ByVal e As System.EventArgs) Handles cmdPrint.Click
 
         Try
+            ' A flag left set by an earlier step, such as a failed save, must not stop this print.
+            ChkErr = 0
             'First display the print options form:
             Dim frmSelPrnt As New frmSelPrnt
             frmSelPrnt.ShowDialog()

@@ -87,6 +87,8 @@ Public Class frmRefractTD
 
     Private Sub cmdPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdPrint.Click
         Try
+            ' A flag left set by an earlier step, such as a failed save, must not stop this print.
+            ChkErr = 0
             Dim frmSelPrnt As New frmSelPrnt
             frmSelPrnt.ShowDialog()
             ' A nonzero ChkErr after the dialog closes ends printing. It is reset here so the next

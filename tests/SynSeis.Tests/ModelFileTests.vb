@@ -78,6 +78,26 @@ Public Class ModelFileTests
     End Sub
 
     <Fact>
+    Public Sub AFailedSaveSaysSoAndStopsNoLaterStep()
+        Load(TwoInterfaces)
+        Project.FileName = Path.Combine(Path.GetTempPath, "no such folder", "model.syn")
+        Using Main As New frmMain, Boxes As New Modals()
+            Main.mnuFileSave.PerformClick()
+            Assert.StartsWith("Error: Write to file operation failed!", Boxes.Seen.Single)
+        End Using
+
+        Using Dlg As New frmPltSeis
+            Dlg.Show()
+            Dlg.chkReflect.Checked = True
+            Dlg.optFor.Checked = True
+            Dlg.optWiggle.Checked = True
+            Dlg.editSweep.Text = "300"
+            Dlg.cmdDraw.PerformClick()
+            Assert.True(Dlg.cmdPrint.Enabled)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub TheReportListsTheModelAndItsTimes()
         Load(TwoInterfaces)
         Dim Report As String = Path.GetTempFileName
