@@ -470,8 +470,9 @@ Public Class frmReflectTD
         ' Ranges include their upper bound: exactly 100 uses TimeScale 10 and ends as 110, exactly
         ' 200 uses 20 and ends as 220.
         If MaxTime <= 10.0! Then
+            ' GetMaxTime has made MaxTime whole here, so each millisecond gets a tic.
             TimeScale = 1.0!
-            nTicMarks = Int(TimeScale)
+            nTicMarks = Int(MaxTime / TimeScale)
         ElseIf MaxTime > 10.0! And MaxTime <= 100.0! Then
             ' Worked example: GetMaxTime turns 55 into 60, then nTicMarks = Int(60 / 10) + 1 = 7
             ' and MaxTime = 70, so in these branches the top of the axis always lands on a tic.

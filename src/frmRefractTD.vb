@@ -465,10 +465,10 @@ Public Class frmRefractTD
         MaxTime = GetMaxTime()
         ' Each branch picks a tick step and makes MaxTime a whole number of steps plus one spare.
         ' For example, 150 gives step 20, Int(7.5)+1 = 8 ticks and MaxTime 160; an exact 140 also
-        ' gives 160. At 10 or below, MaxTime is kept and only the labels 0.0 and 1.0 are drawn.
+        ' gives 160. At 10 or below, MaxTime is kept and each millisecond gets a tick.
         If MaxTime <= 10 Then
             TimeScale = 1
-            TimeTicks = Int(TimeScale)
+            TimeTicks = Int(MaxTime / TimeScale)
         ElseIf MaxTime > 10 And MaxTime <= 100 Then
             TimeScale = 10
             TimeTicks = Int(MaxTime / TimeScale) + 1

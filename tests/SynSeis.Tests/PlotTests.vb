@@ -17,6 +17,12 @@ Public Class PlotTests
     Private Const DeepReflectors As String = """Deep""" & vbCrLf & """E"",""C"",2" & vbCrLf & "1000,50" & vbCrLf & "2000,100" & vbCrLf & "3000" & vbCrLf & "2" & vbCrLf & "2" & vbCrLf
 
     ''' <summary>
+    ''' A model whose arrivals all come within 10 ms: a 2000 m/s layer 1 m thick over 5000 m/s,
+    ''' geophones every 0.5 m from 0.5 m.
+    ''' </summary>
+    Private Const ShortTimes As String = """Short""" & vbCrLf & """M"",""C"",1" & vbCrLf & "2000,1" & vbCrLf & "5000" & vbCrLf & "0.5" & vbCrLf & "0.5" & vbCrLf
+
+    ''' <summary>
     ''' Answers the print dialog as a user who asks for two copies; the document is drawn into a
     ''' preview, not printed.
     ''' </summary>
@@ -26,6 +32,22 @@ Public Class PlotTests
                    f.Controls.OfType(Of GroupBox).Single(Function(g) g.Text = "Copies").Controls.OfType(Of NumericUpDown).Single.Value = 2
                    DirectCast(f.AcceptButton, Button).PerformClick()
                End Sub
+    End Function
+
+    ''' <summary>
+    ''' Counts, on the screen, the tics of the time axis drawn left of the curve's picture box.
+    ''' </summary>
+    Private Shared Function TimeTics(ByVal Dlg As frmReflectTD) As Integer
+        Dim Top As Point = Dlg.PointToScreen(New Point(Dlg.picTD.Left - 6, Dlg.picTD.Top - 5))
+        Dim Tics As Integer = 0, Dark As Boolean = False, y As Integer
+        Using Column As New Bitmap(1, Dlg.picTD.Height + 10), g As Graphics = Graphics.FromImage(Column)
+            g.CopyFromScreen(Top, Point.Empty, Column.Size)
+            For y = 0 To Column.Height - 1
+                If Column.GetPixel(0, y).GetBrightness < 0.5 AndAlso Not Dark Then Tics += 1
+                Dark = Column.GetPixel(0, y).GetBrightness < 0.5
+            Next y
+        End Using
+        Return Tics
     End Function
 
     Private Shared Sub RightClick(ByVal target As Control, ByVal x As Single, ByVal y As Single)
@@ -180,14 +202,17 @@ Public Class PlotTests
     End Sub
 
     <Theory>
-    <InlineData(TwoInterfaces, 300)>
-    <InlineData(DeepReflectors, 220)>
-    Public Sub ReflectionCurveTimeAxisReachesPastTheLatestArrival(ByVal model As String, ByVal axisTop As Single)
+    <InlineData(TwoInterfaces, 300, 7)>
+    <InlineData(DeepReflectors, 220, 12)>
+    <InlineData(ShortTimes, 7, 8)>
+    Public Sub ReflectionCurveTimeAxisReachesPastTheLatestArrival(ByVal model As String, ByVal axisTop As Single, ByVal tics As Integer)
         Load(model)
         Using Dlg As New frmReflectTD
             Dlg.Show()
             Dlg.Refresh()
             Assert.Equal(axisTop, DirectCast(PrivateField(Dlg, "MaxTime"), Single))
+            ' Tics from 0 to the top of the axis: under 10 ms one a millisecond.
+            Assert.Equal(tics, TimeTics(Dlg))
         End Using
     End Sub
 
