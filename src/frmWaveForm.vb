@@ -324,9 +324,15 @@ Public Class frmWaveForm
     End Sub
 
     Private Sub cmdDraw_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdDraw.Click
+        ' Every box must hold a number, the amplitude one that fits an Integer, the signal length
+        ' must not be negative and the sweep time must be above zero; else nothing is stored.
+        If Not (IsNumeric(editAmp.Text) And IsNumeric(editFreq.Text) And IsNumeric(editLamda.Text) And IsNumeric(editRange.Text)) _
+           OrElse Math.Abs(CDbl(editAmp.Text)) > Integer.MaxValue OrElse CSng(editLamda.Text) < 0 OrElse CSng(editRange.Text) <= 0 Then
+            MessageBox.Show("An invalid AMPLITUDE, FREQUENCY, SIGNAL LENGTH or SWEEP TIME has been entered!", "Warning", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            Exit Sub
+        End If
         If SeisSig Then
             ' The box shows frequency times HzConv, so divide to get back to stored units.
-            ' Non-numeric text makes CSng throw.
             tmpSeisFreq = CSng(editFreq.Text) / HzConv
             ' CSng is stored into an Integer, so fractional amplitudes are rounded.
             tmpSeisAmp = CSng(editAmp.Text)

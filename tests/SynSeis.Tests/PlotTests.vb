@@ -159,6 +159,19 @@ Public Class PlotTests
         Assert.Equal({60, 3.0F, SeisAmp}, {AirAmp, AirFreq, 40})
         AirAmp = 80
         AirFreq = 2.0
+
+        ' An empty box and a zero sweep time are refused, and the trace is drawn as before.
+        Using Dlg As New frmWaveForm, Boxes As New Modals()
+            Dlg.Show()
+            Dlg.editAmp.Text = ""
+            Dlg.cmdDraw.PerformClick()
+            Dlg.editAmp.Text = "40"
+            Dlg.editRange.Text = "0"
+            Dlg.cmdDraw.PerformClick()
+            Dlg.Refresh()
+            Assert.Equal(2, Boxes.Seen.Count)
+            Assert.All(Boxes.Seen, Sub(s) Assert.StartsWith("Warning: An invalid AMPLITUDE", s))
+        End Using
     End Sub
 
     <Fact>
