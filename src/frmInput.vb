@@ -661,13 +661,14 @@ Public Class frmInput
         NoRefractionAnalysis = False
         For i = 1 To nInterfaces
             ' Only a faster layer above a slower one counts; equal velocities do not. Each
-            ' inversion prompts separately. Answering No keeps the flag as earlier answers set it
-            ' and leaves the spacing controls disabled. nThk and nVel are already replaced by
-            ' then.
+            ' inversion prompts separately. nThk and nVel are already replaced by then, so
+            ' answering No also turns off Compute Times and Accept, which an earlier acceptance
+            ' may have turned on.
             If nVel(i) > nVel(i + 1) Then
                 Dim ctmp As String = "VELOCITY INVERSION; an overlying velocity is greater than an underlying velocity!  REFRACTION analysis will not be performed, however, reflection seismograms may be produced.  Do you wish to continue with the computations?"
                 Dim rval As DialogResult = MessageBox.Show(ctmp, "Warning", MessageBoxButtons.YesNo, MessageBoxIcon.Warning)
                 If rval = Windows.Forms.DialogResult.No Then
+                    cmdCompTime.Enabled = False : cmdAccept.Enabled = False
                     Exit Sub
                 End If
 
