@@ -139,6 +139,8 @@ Public Class frmMain
                     ' TextToPrint must be filled from the report file before Print, because
                     ' PrintPage reads only TextToPrint.
                     CreateTextToPrint()                         'call to create text to print
+                    ' A report that could not be read has been reported, and nothing is printed.
+                    If TextToPrint = "" Then Exit Sub
                     ' Without this the document would print on the default printer, not the one
                     ' picked in the dialog.
                     PrintDoc.PrinterSettings = PrintDialog.PrinterSettings  'prints on the selected printer
@@ -806,6 +808,7 @@ Public Class frmMain
 
             FileClose(1)
             MessageBox.Show("Save operation failed!" & vbCrLf & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            ChkErr = 1                          'callers then keep no report file name
 
         End Try
 
@@ -909,6 +912,8 @@ Public Class frmMain
             ChkErr = 0
             Exit Sub                        'and exit the subroutine
         End If
+        ' The model is new, so the report of the last one can not be printed for it.
+        mnuFilePrint.Enabled = False
 
         Try
 
@@ -931,7 +936,7 @@ Public Class frmMain
 
             ElseIf Result = System.Windows.Forms.DialogResult.Cancel Then       'if user clicks Cancel
                 ' Cancelling here exits before the buttons and menus below are shown, so they stay
-                ' as they were.
+                ' as they were, but for Print, turned off above.
                 MessageBox.Show("A name for the report file has not been entered; therefore, a report can not be printed.", "No Report File", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Exit Sub
             End If
@@ -979,7 +984,7 @@ Public Class frmMain
                 End If
 
                 ' Menus are enabled before the report prompt, so cancelling the report still
-                ' leaves the loaded model usable.
+                ' leaves the loaded model usable. Print waits for this model's report.
                 Project.FileName = OpenFileDialog.FileName                      'assigns user file to project filename
                 PrevData = True
                 mnuShowTimes.Enabled = True                                     'makes buttons and menus visible and enabled
@@ -987,7 +992,7 @@ Public Class frmMain
                 mnuViewEdit.Enabled = True
                 mnuFileSave.Enabled = True
                 mnuFileSaveAs.Enabled = True
-                mnuFilePrint.Enabled = True
+                mnuFilePrint.Enabled = False
                 btnSave.Visible = True
                 btnListRefr.Visible = True
                 btnListRefl.Visible = True
