@@ -87,9 +87,9 @@ Public Class frmPltSeis
             Y1 = picSeis.ClientRectangle.Height : Y2 = 0                    ' Sweep from top of screen to bottom screen
             If DelayTime <> 0 Then                                          ' If delay time then                   
                 ' GrndRoll counts grid lines here, not ground roll. Example: DelayTime 130 and
-                ' IncLine 25 give CInt(5.2) + 1 = 6, so the first line is at 150 ms, drawn 598 *
+                ' IncLine 25 give Int(5.2) + 1 = 6, so the first line is at 150 ms, drawn 598 *
                 ' 20 / 500 = 23.9 points from the left.
-                GrndRoll = CInt(DelayTime / IncLine) + 1                  ' start at the first line that follows the trace start  
+                GrndRoll = CInt(Int(DelayTime / IncLine)) + 1             ' start at the first line that follows the trace start  
             Else
                 GrndRoll = 1
             End If
@@ -343,7 +343,7 @@ NextI:  Next
         TmpY = YAxisStrt : Ystrt = YAxisStrt + SynSeisMod.yAxisIn
         ' When delay time print correct beginning of the        
         If DelayTime <> 0 Then                ' first time line for seismogram      
-            ' Int truncates here, where the screen plot uses CInt.
+            ' Int truncates, as on the screen plot.
             GrndRoll = CInt(Int(DelayTime / IncLine) + 1) ' Initialize first time line   
         Else
             GrndRoll = 1
@@ -402,13 +402,13 @@ NextI:  Next
         If DelayTime <> 0 Then                 ' Print correct time label for delayed time axis  
             ' If the delay is a multiple of IncNum, the first label sits at the left edge and one
             ' extra label fits. Otherwise labels start at the next multiple. Example: delay 120
-            ' and IncNum 50 give CInt(2.4) + 1 = 3, so the first label is 150. A delay of 100
+            ' and IncNum 50 give Int(2.4) + 1 = 3, so the first label is 150. A delay of 100
             ' gives a first label of 100.
             If DelayTime Mod IncNum = 0 Then
                 GrndRoll = CInt(DelayTime / IncNum)
                 NumLines = NumLines + 1
             Else
-                GrndRoll = CInt(DelayTime / IncNum) + 1
+                GrndRoll = CInt(Int(DelayTime / IncNum)) + 1
                 NumLines = NumLines - 1
             End If
             TickY = Y_Step
@@ -575,7 +575,7 @@ PrntyAxis:
                 GrndRoll = CInt(DelayTime / IncNum)           ' at start of trace and label the values for
                 NumLines = NumLines + 1
             Else
-                GrndRoll = CInt(DelayTime / IncNum) + 1        ' the labels on time axis
+                GrndRoll = CInt(Int(DelayTime / IncNum)) + 1   ' the labels on time axis
                 NumLines = NumLines - 1
             End If
             Y1 = Strt_Y
@@ -974,7 +974,7 @@ PrntyAxis:
                 GrndRoll = CInt(DelayTime / IncNum)           ' at start of trace and label the values for
                 NumLines = NumLines + 1
             Else
-                GrndRoll = CInt(DelayTime / IncNum) + 1        ' the labels on time axis
+                GrndRoll = CInt(Int(DelayTime / IncNum)) + 1   ' the labels on time axis
                 NumLines = NumLines - 1
             End If
             Y1 = Strt_Y
