@@ -374,7 +374,7 @@ NextI:  Next
                     Ystrt = Y_Step - SynSeisMod.yAxisIn * (Trace(25 - i, j) / 100) * TraceHt
                     e.Graphics.DrawLine(TmpPen, TmpX, TmpY, Xstrt, Ystrt)
                     If WIGGLEtrace = False Then
-                        If TmpY < Y_Step Then _
+                        If Ystrt < Y_Step Then _
                         e.Graphics.DrawLine(TmpPen, Xstrt, Ystrt, Xstrt, Y_Step)
                     End If
                     TmpX = Xstrt : TmpY = Ystrt
@@ -389,7 +389,7 @@ NextI:  Next
                     Ystrt = Y_Step - SynSeisMod.yAxisIn * (Trace(i, j) / 100) * TraceHt
                     e.Graphics.DrawLine(TmpPen, TmpX, TmpY, Xstrt, Ystrt)
                     If WIGGLEtrace = False Then
-                        If TmpY < Y_Step Then _
+                        If Ystrt < Y_Step Then _
                         e.Graphics.DrawLine(TmpPen, Xstrt, Ystrt, Xstrt, Y_Step)
                     End If
                     TmpX = Xstrt : TmpY = Ystrt
