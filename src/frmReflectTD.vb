@@ -962,7 +962,7 @@ Public Class frmReflectTD
 
                     xCenter = xUpper - (QuikDot / 2)
                     yCenter = Lower - (QuikDot / 2)
-                    e.Graphics.DrawRectangle(MyPen, xCenter, yCenter, DotWidth, DotHeight)
+                    e.Graphics.FillRectangle(MyBrush, xCenter, yCenter, DotWidth, DotHeight)
 
                     'Next label it:
                     dtSS = PrintedSize(e.Graphics, "1", fTitle)                'Measure string
@@ -992,7 +992,7 @@ Public Class frmReflectTD
                     xUpper += SymSpace
                     xCenter = xUpper - (QuikDot / 2)
                     yCenter = Lower - (QuikDot / 2)
-                    e.Graphics.FillEllipse(Brushes.Black, xCenter, yCenter, DotWidth, DotHeight)
+                    e.Graphics.FillEllipse(MyBrush, xCenter, yCenter, DotWidth, DotHeight)
 
                     'Next label it:
                     dtSS = PrintedSize(e.Graphics, "3", fTitle)                'Measure string
