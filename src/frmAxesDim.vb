@@ -23,9 +23,11 @@ Public Class frmAxesDim
         '   This is the Load subroutine for the frmAxesDim form.
         '*************************************************************************************
 
+        ' The designer's disabled colour is kept before checking the box runs its handler, which
+        ' paints the boxes with it.
+        DisabledColor = editXaxis.BackColor
         chkSize.Checked = True
         SelectDefault = True
-        DisabledColor = editXaxis.BackColor
 
         ' These match the chkSize caption. They are stored here because Accept only writes values
         ' in custom mode.
