@@ -107,9 +107,9 @@ Module SynSeisMod
         ' Titles longer than 50 characters are cut to 50 and marked with "...".
         If Len(Ftemp) > 50 Then
             Ftemp = Ftemp.Remove(50, Len(Ftemp) - 50)
-            PrintString(e.Graphics, "Project Title:  " & Ftemp & "...", myFont, New SolidBrush(Color.Black), XendF, YendF)
+            PrintString(e.Graphics, "Project Title:  " & Ftemp & "...", myFont, Brushes.Black, XendF, YendF)
         Else
-            PrintString(e.Graphics, "Project Title:  " & Ftemp, myFont, New SolidBrush(Color.Black), XendF, YendF)
+            PrintString(e.Graphics, "Project Title:  " & Ftemp, myFont, Brushes.Black, XendF, YendF)
         End If
 
         ' FileName.
@@ -125,42 +125,42 @@ Module SynSeisMod
         End If
         If Len(Ftemp) > 50 Then
             Ftemp = Ftemp.Remove(50, Len(Ftemp) - 50)
-            PrintString(e.Graphics, "Project File Name:  " & Ftemp & "...", myFont, New SolidBrush(Color.Black), XendF, YendF)
+            PrintString(e.Graphics, "Project File Name:  " & Ftemp & "...", myFont, Brushes.Black, XendF, YendF)
         Else
-            PrintString(e.Graphics, "Project File Name:  " & Ftemp, myFont, New SolidBrush(Color.Black), XendF, YendF)
+            PrintString(e.Graphics, "Project File Name:  " & Ftemp, myFont, Brushes.Black, XendF, YendF)
         End If
 
         ' Interfaces.
         YendF = YendF + Prog_Y
-        PrintString(e.Graphics, "Number of Interfaces:  " & Project.Interfaces.ToString, myFont, New SolidBrush(Color.Black), XendF, YendF)
+        PrintString(e.Graphics, "Number of Interfaces:  " & Project.Interfaces.ToString, myFont, Brushes.Black, XendF, YendF)
 
         ' Shot offset.
         YendF = YendF + Prog_Y
-        PrintString(e.Graphics, "Shot Offset:  " & Project.ShotOffset.ToString & Dlbl, myFont, New SolidBrush(Color.Black), XendF, YendF)
+        PrintString(e.Graphics, "Shot Offset:  " & Project.ShotOffset.ToString & Dlbl, myFont, Brushes.Black, XendF, YendF)
 
         ' Spacing information.
         YendF = YendF + Prog_Y
         ' Any SpacType other than "C" is reported as variable spacing.
         If Project.SpacType = "C" Then
-            PrintString(e.Graphics, "Geophone Spacing:  " & Project.ConstGeoSpac.ToString & Dlbl, myFont, New SolidBrush(Color.Black), XendF, YendF)
+            PrintString(e.Graphics, "Geophone Spacing:  " & Project.ConstGeoSpac.ToString & Dlbl, myFont, Brushes.Black, XendF, YendF)
         Else
-            PrintString(e.Graphics, "Geophone Spacing:  Variable", myFont, New SolidBrush(Color.Black), XendF, YendF)
+            PrintString(e.Graphics, "Geophone Spacing:  Variable", myFont, Brushes.Black, XendF, YendF)
         End If
 
         ' Total Spread Length.
         XendF = XstartF + 2.8
         ' GeoSpacing holds positions measured from the shot, so entry MAXPHONES, the last
         ' geophone, serves as the spread length.
-        PrintString(e.Graphics, "Total Spread Length:  " & Project.GeoSpacing(MAXPHONES).ToString & Dlbl, myFont, New SolidBrush(Color.Black), XendF, YendF)
+        PrintString(e.Graphics, "Total Spread Length:  " & Project.GeoSpacing(MAXPHONES).ToString & Dlbl, myFont, Brushes.Black, XendF, YendF)
         YendF = YendF + Prog_Y
 
         ' Layered Earth Model data.  Header first.
         XendF = XstartF + 1.0
         ' Any Units value other than "E" prints the metric headings.
         If Project.Units = "E" Then
-            PrintString(e.Graphics, "Layer No.    Thickness (ft)     Depth (ft)     Velocity (ft/s)", myFont, New SolidBrush(Color.Black), XendF, YendF)
+            PrintString(e.Graphics, "Layer No.    Thickness (ft)     Depth (ft)     Velocity (ft/s)", myFont, Brushes.Black, XendF, YendF)
         Else
-            PrintString(e.Graphics, "Layer No.    Thickness (m)     Depth (m)     Velocity (m/s)", myFont, New SolidBrush(Color.Black), XendF, YendF)
+            PrintString(e.Graphics, "Layer No.    Thickness (m)     Depth (m)     Velocity (m/s)", myFont, Brushes.Black, XendF, YendF)
         End If
 
         ' Next, individual layer data.
@@ -181,13 +181,13 @@ Module SynSeisMod
             End If
 
             XendF = XstartF + 1.2
-            PrintString(e.Graphics, No.PadLeft(2), myFont, New SolidBrush(Color.Black), XendF, YendF)
+            PrintString(e.Graphics, No.PadLeft(2), myFont, Brushes.Black, XendF, YendF)
             XendF = XstartF + 1.85
-            PrintString(e.Graphics, D.PadLeft(7), myFont, New SolidBrush(Color.Black), XendF, YendF)
+            PrintString(e.Graphics, D.PadLeft(7), myFont, Brushes.Black, XendF, YendF)
             XendF = XstartF + 2.85
-            PrintString(e.Graphics, Lbl.PadLeft(7), myFont, New SolidBrush(Color.Black), XendF, YendF)
+            PrintString(e.Graphics, Lbl.PadLeft(7), myFont, Brushes.Black, XendF, YendF)
             XendF = XstartF + 3.7
-            PrintString(e.Graphics, V.PadLeft(8), myFont, New SolidBrush(Color.Black), XendF, YendF)
+            PrintString(e.Graphics, V.PadLeft(8), myFont, Brushes.Black, XendF, YendF)
         Next i
 
         ' Draw the rectangle that contains the above information.
@@ -199,6 +199,7 @@ Module SynSeisMod
 
         ' Clean up.
         myPen.Dispose()
+        myFont.Dispose()
 
     End Sub
 

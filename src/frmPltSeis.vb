@@ -486,6 +486,11 @@ PrntyAxis:
                              (Color.Black), 0, 0)
         ' The transform must be reset, or everything drawn later would be rotated too.
         e.Graphics.ResetTransform()
+        LabelFont.Dispose()
+        TitleFont.Dispose()
+        AxisFont.Dispose()
+        TmpPen.Dispose()
+        AxisPen.Dispose()
 
         If PrntSeisOnly Then Exit Sub
 
@@ -493,9 +498,6 @@ PrntyAxis:
         YAxisStrt = YAxisStrt + 4.5
         ' The report box starts 4.5 inches below the top of the axis.
         Call Add_Information_Box(e, MarginWidth, PrntWd, YAxisStrt)
-        LabelFont.Dispose()
-        TitleFont.Dispose()
-        AxisFont.Dispose()
     End Sub
 
     Private Sub DrawGeophoneAxis()
@@ -520,8 +522,7 @@ PrntyAxis:
             SizeOfString = g.MeasureString(Num, LabelFont)
             PosX = CInt(Strt_X - SizeOfString.Width - GeoNum)
             PosY = CInt(Strt_Y + (GrndRoll * GridInc) - GridInc - (SizeOfString.Height / 2))
-            g.DrawString(Num.PadLeft(2), LabelFont, New SolidBrush _
-            (Color.Black), PosX, PosY)
+            g.DrawString(Num.PadLeft(2), LabelFont, Brushes.Black, PosX, PosY)
         Next
         Title = "Geophone Number"       ' String for vertical axis scale
         TextLen = SizeOfString.Width
@@ -531,8 +532,7 @@ PrntyAxis:
         PosY = CInt(picSeis.Top + ((picSeis.Height + SizeOfString.Width) / 2))
         g.TranslateTransform(PosX, PosY)
         g.RotateTransform(270)
-        g.DrawString(Title, TitleFont, New SolidBrush _
-        (Color.Black), 0, 0)
+        g.DrawString(Title, TitleFont, Brushes.Black, 0, 0)
         g.ResetTransform()
         ' Dispose to avoid memory leak                                                           
         TmpPen.Dispose() : g.Dispose()
@@ -568,7 +568,7 @@ PrntyAxis:
         ' traces 
         Strt_Y = picSeis.Top + picSeis.Height + GeoNum                 ' Put it beneath the traces
         End_X = Strt_X + picSeis.ClientRectangle.Width                 ' Mark end of traces
-        g.DrawLine(New Pen(Color.Black, 1), Strt_X, Strt_Y, End_X, Strt_Y)      ' Draw a line
+        g.DrawLine(TmpPen, Strt_X, Strt_Y, End_X, Strt_Y)      ' Draw a line
         If DelayTime <> 0 Then                                      ' Determine number line to start with
             ' The label start and count follow the same rule as the printed time axis.
             If DelayTime Mod IncNum = 0 Then
@@ -588,8 +588,7 @@ PrntyAxis:
                     SizeOfString = g.MeasureString(Num, LabelFont)
                     PosX = CInt(X1 - (SizeOfString.Width / 2))
                     PosY = CInt(Y1 + GeoNum + (SizeOfString.Height * 0.25))
-                    g.DrawString(Num, LabelFont, New SolidBrush _
-                                (Color.Black), PosX, PosY)
+                    g.DrawString(Num, LabelFont, Brushes.Black, PosX, PosY)
                     GrndRoll = GrndRoll + 1
                 Else
                     Exit For
@@ -605,8 +604,7 @@ PrntyAxis:
                     SizeOfString = g.MeasureString(Num, LabelFont)
                     PosX = CInt(X1 - (SizeOfString.Width / 2))
                     PosY = CInt(Y1 + GeoNum + (SizeOfString.Height * 0.25))
-                    g.DrawString(Num, LabelFont, New SolidBrush _
-                                (Color.Black), PosX, PosY)
+                    g.DrawString(Num, LabelFont, Brushes.Black, PosX, PosY)
                 Else
                     Exit For
                 End If
@@ -616,8 +614,7 @@ PrntyAxis:
         SizeOfString = g.MeasureString(Title, TitleFont)
         PosX = CInt(Strt_X + ((picSeis.ClientRectangle.Width - SizeOfString.Width) / 2))
         PosY = CInt(Strt_Y + (2 * SizeOfString.Height))
-        g.DrawString(Title, TitleFont, New SolidBrush _
-            (Color.Black), PosX, PosY)
+        g.DrawString(Title, TitleFont, Brushes.Black, PosX, PosY)
 
         ' Dispose to avoid memory leak   
         TmpPen.Dispose() : g.Dispose()
@@ -629,8 +626,11 @@ PrntyAxis:
         ' Allows an image to be made visible while drawing (useful for long time jobs)  
         Dim g As Graphics, b As New Bitmap(PltWindow.Width, PltWindow.Height)
 
-        ' Each call creates a new bitmap the size of the whole PictureBox and shows it at once.
+        ' Each call creates a new bitmap the size of the whole PictureBox and shows it at once,
+        ' and releases the one it replaces.
+        Dim OldImage As Image = PltWindow.Image
         PltWindow.Image = b                 ' Turn the drawing pad into an image               
+        If OldImage IsNot Nothing Then OldImage.Dispose()
         g = Graphics.FromImage(b)           ' Create graphic object                            
         Return g
     End Function
@@ -968,7 +968,7 @@ PrntyAxis:
         ' traces
         Strt_Y = picSeis.Top + picSeis.Height + GeoNum                 ' Put it beneath the traces
         End_X = Strt_X + picSeis.ClientRectangle.Width                 ' Mark end of traces
-        g.DrawLine(New Pen(Color.Black, 1), Strt_X, Strt_Y, End_X, Strt_Y)      ' Draw a line
+        g.DrawLine(TmpPen, Strt_X, Strt_Y, End_X, Strt_Y)      ' Draw a line
         If DelayTime <> 0 Then                                      ' Determine number line to start with
             If DelayTime Mod IncNum = 0 Then
                 GrndRoll = CInt(DelayTime / IncNum)           ' at start of trace and label the values for
@@ -987,8 +987,7 @@ PrntyAxis:
                     SizeOfString = g.MeasureString(Num, LabelFont)
                     PosX = CInt(X1 - (SizeOfString.Width / 2))
                     PosY = CInt(Y1 + GeoNum + (SizeOfString.Height * 0.25))
-                    g.DrawString(Num, LabelFont, New SolidBrush _
-                                (Color.Black), PosX, PosY)
+                    g.DrawString(Num, LabelFont, Brushes.Black, PosX, PosY)
                     GrndRoll = GrndRoll + 1
                 Else
                     Exit For
@@ -1004,8 +1003,7 @@ PrntyAxis:
                     SizeOfString = g.MeasureString(Num, LabelFont)
                     PosX = CInt(X1 - (SizeOfString.Width / 2))
                     PosY = CInt(Y1 + GeoNum + (SizeOfString.Height * 0.25))
-                    g.DrawString(Num, LabelFont, New SolidBrush _
-                                (Color.Black), PosX, PosY)
+                    g.DrawString(Num, LabelFont, Brushes.Black, PosX, PosY)
                 Else
                     Exit For
                 End If
@@ -1015,8 +1013,7 @@ PrntyAxis:
         SizeOfString = g.MeasureString(Title, TitleFont)
         PosX = CInt(Strt_X + ((picSeis.ClientRectangle.Width - SizeOfString.Width) / 2))
         PosY = CInt(Strt_Y + (2 * SizeOfString.Height))
-        g.DrawString(Title, TitleFont, New SolidBrush _
-                (Color.Black), PosX, PosY)
+        g.DrawString(Title, TitleFont, Brushes.Black, PosX, PosY)
         ' Display the geophone number axis
         GridInc = picSeis.ClientRectangle.Height / 25
         Strt_X = picSeis.Left
@@ -1030,8 +1027,7 @@ PrntyAxis:
             SizeOfString = g.MeasureString(Num, LabelFont)
             PosX = CInt(Strt_X - SizeOfString.Width - GeoNum)
             PosY = CInt(Strt_Y + (i * GridInc) - GridInc - (SizeOfString.Height / 2))
-            g.DrawString(Num.PadLeft(2), LabelFont, New SolidBrush _
-            (Color.Black), PosX, PosY)
+            g.DrawString(Num.PadLeft(2), LabelFont, Brushes.Black, PosX, PosY)
         Next
         Title = "Geophone Number"       ' String for vertical axis scale
         TextLen = SizeOfString.Width
@@ -1041,8 +1037,7 @@ PrntyAxis:
         PosY = CInt(picSeis.Top + ((picSeis.Height + SizeOfString.Width) / 2))
         g.TranslateTransform(PosX, PosY)
         g.RotateTransform(270)
-        g.DrawString(Title, TitleFont, New SolidBrush _
-        (Color.Black), 0, 0)
+        g.DrawString(Title, TitleFont, Brushes.Black, 0, 0)
         g.ResetTransform()
         ' Dispose to avoid memory leak
         TmpPen.Dispose() : g.Dispose()

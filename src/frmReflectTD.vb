@@ -241,6 +241,7 @@ Public Class frmReflectTD
         Dim DotSize As New Size(6, 6)
         Dim j, nLayer As Integer                              'Counters
         Dim LGBrush As SolidBrush
+        Dim LGPen As New Pen(PltColors(0), 1.0!)
         ' Each paint replaces picTD.Image with a fresh bitmap, so curves from an earlier paint do
         ' not remain. g is disposed at the end; the bitmap stays with picTD.
         Dim g As Graphics = GetGraphicsObject()
@@ -270,7 +271,7 @@ Public Class frmReflectTD
             yUpper = yOrigin - Me.picTD.ClientRectangle.Height * (Project.RFL_Times(j, 1) / MaxTime)
             ' PltColors(0) is red, the same colour used for the direct-wave dots and its legend
             ' row.
-            g.DrawLine(New Pen(PltColors(0), 1.0!), xLower, yLower, xUpper, yUpper)
+            g.DrawLine(LGPen, xLower, yLower, xUpper, yUpper)
             xLower = xUpper
             yLower = yUpper
         Next j
@@ -282,7 +283,7 @@ Public Class frmReflectTD
             DirXY(j, 1) = xLower            'Save coordinates in array for later use
             DirXY(j, 2) = yLower
             ptSpot = New Point(CInt(xLower - 3), CInt(yLower - 3))
-            g.FillRectangle(New SolidBrush(Color.Red), New Rectangle(ptSpot, DotSize))
+            g.FillRectangle(Brushes.Red, New Rectangle(ptSpot, DotSize))
         Next j
 
         'Finally, loop through successive LAYER arrivals to generate and plot the
@@ -291,6 +292,7 @@ Public Class frmReflectTD
 
             'Set the brush color for the reflected arrival plots:
             LGBrush = New SolidBrush(PltColors(nLayer - 1))
+            LGPen.Color = PltColors(nLayer - 1)
 
             'OK, now the near-offset starting point:
             xLower = xOrigin + Me.picTD.ClientRectangle.Width * (Project.GeoSpacing(1) / MaxDist)
@@ -300,7 +302,7 @@ Public Class frmReflectTD
             For j = 2 To 24
                 xUpper = xOrigin + Me.picTD.ClientRectangle.Width * (Project.GeoSpacing(j) / MaxDist)
                 yUpper = yOrigin - Me.picTD.ClientRectangle.Height * (Project.RFL_Times(j, nLayer) / MaxTime)
-                g.DrawLine(New Pen(PltColors(nLayer - 1), 1.0!), xLower, yLower, xUpper, yUpper)
+                g.DrawLine(LGPen, xLower, yLower, xUpper, yUpper)
                 xLower = xUpper
                 yLower = yUpper
             Next j
@@ -312,8 +314,9 @@ Public Class frmReflectTD
                 GeoXY(nLayer - 1, j, 1) = xLower            'Save coordinates in array for later use
                 GeoXY(nLayer - 1, j, 2) = yLower
                 ptLayer = New Point(CInt(xLower - 3), CInt(yLower - 3))
-                g.FillRectangle(New SolidBrush(PltColors(nLayer - 1)), New Rectangle(ptLayer, DotSize))
+                g.FillRectangle(LGBrush, New Rectangle(ptLayer, DotSize))
             Next j
+            LGBrush.Dispose()
 
         Next nLayer
 
@@ -322,7 +325,7 @@ Public Class frmReflectTD
 
         'Release GDI resources when done:
         g.Dispose()
-        LGBrush.Dispose()
+        LGPen.Dispose()
 
     End Sub
 
@@ -635,7 +638,7 @@ Public Class frmReflectTD
         x1 = rect.X + 25
         y = rect.Y + dy
 
-        g.DrawRectangle(New Pen(Color.Black, 1), rect)
+        g.DrawRectangle(Pens.Black, rect)
         'Draw in the interface lines and text:
         For i = 0 To Project.Interfaces
             x2 = x1 + 30
@@ -654,11 +657,11 @@ Public Class frmReflectTD
             g.DrawString(Str, LegFont, MyBrush, ix, iy)
             y += dy
 
+            'Dispose of objects that require resource links to GDI:
+            MyPen.Dispose()
+            MyBrush.Dispose()
         Next i
 
-        'Dispose of objects that require resource links to GDI:
-        MyPen.Dispose()
-        MyBrush.Dispose()
         g.Dispose()
         LegFont.Dispose()
 
@@ -1100,6 +1103,13 @@ Public Class frmReflectTD
             End Select
         Next n
 
+        'Release GDI resources when done:
+        UsePen.Dispose()
+        fMed.Dispose()
+        fBig.Dispose()
+        fTiny.Dispose()
+        fTitle.Dispose()
+
         'Don't add information if only print time-distance plot:
         If PrntTDOnly = True Then
             Exit Sub
@@ -1109,21 +1119,17 @@ Public Class frmReflectTD
         yAxis += 1.25!           'Move box down to provide cushion
         Add_Information_Box(e, Left, w, yAxis)
 
-        'Release GDI resources when done:
-        UsePen.Dispose()
-        fMed.Dispose()
-        fBig.Dispose()
-        fTiny.Dispose()
-
     End Sub
 
     Private Function GetGraphicsObject() As Graphics
 
         ' The bitmap takes the full control size, border included, which is a little larger than
         ' the client area the curves use. The caller owns the returned Graphics and must dispose
-        ' it.
+        ' it. The previous bitmap is released.
         Dim myBMP As New Bitmap(picTD.Width, picTD.Height)
+        Dim OldBMP As Image = picTD.Image
         picTD.Image = myBMP
+        If OldBMP IsNot Nothing Then OldBMP.Dispose()
         Dim g As Graphics = Graphics.FromImage(myBMP)
 
         Return g

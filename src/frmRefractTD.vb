@@ -734,6 +734,13 @@ Public Class frmRefractTD
         PrintString(e.Graphics, "Intercept Time", fnt12, _
                               New SolidBrush(Color.Black), tx1, ty1)
 
+        pen0.Dispose()
+        pen1.Dispose()
+        pen2.Dispose()
+        FntTmp.Dispose()
+        fnt.Dispose()
+        fnt12.Dispose()
+
         If PrntTDOnly Then
             Exit Sub
         Else
@@ -744,20 +751,15 @@ Public Class frmRefractTD
         'module_information_box
         Add_Information_Box(e, LMarg, pw, ty)
 
-
-        pen0.Dispose()
-        pen1.Dispose()
-        pen2.Dispose()
-        FntTmp.Dispose()
-        fnt.Dispose()
-        fnt12.Dispose()
     End Sub
     Private Function GetGraphicsObject() As Graphics
         Dim g As Graphics
         ' A new bitmap is made on every call and set as picTD.Image, so each paint redraws the
-        ' graph from scratch.
+        ' graph from scratch. The previous bitmap is released.
         Dim objBMP As New Bitmap(picTD.Width, picTD.Height)
+        Dim OldBMP As Image = picTD.Image
         picTD.Image = objBMP
+        If OldBMP IsNot Nothing Then OldBMP.Dispose()
         g = Graphics.FromImage(objBMP)
         Return g
     End Function

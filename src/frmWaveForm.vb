@@ -180,21 +180,27 @@ Public Class frmWaveForm
             Txtsz = grTime.MeasureString(ScaleText, AxisFont)
             xStart = xLine - Txtsz.Width / 2
             yStart = yLine + 1.5 * AxisSize
-            grTime.DrawString(ScaleText, AxisFont, New SolidBrush(Color.Black), xStart, yStart)
+            grTime.DrawString(ScaleText, AxisFont, Brushes.Black, xStart, yStart)
         Next
         Txtsz = grTime.MeasureString("Time (ms)", AxisFont)
         xStart = XaxisX0 + (picWaveForm.ClientRectangle.Width - Txtsz.Width) / 2
         yStart = XaxisY0 + 2 * Txtsz.Height
-        grTime.DrawString("Time (ms)", AxisFont, New SolidBrush(Color.Black), xStart, yStart)
+        grTime.DrawString("Time (ms)", AxisFont, Brushes.Black, xStart, yStart)
+        'free resources
+        grTime.Dispose()
+        MovPen.Dispose()
+        AxisFont.Dispose()
     End Sub
 
     Private Function GetGraphicsObject() As Graphics
         Dim drawImage As Bitmap
 
-        ' A fresh bitmap is made on every plot and replaces the previous Image.
+        ' A fresh bitmap is made on every plot and replaces the previous Image, which is released.
         drawImage = New Bitmap(picWaveForm.Width, picWaveForm.Height)
 
+        Dim OldImage As Image = picWaveForm.Image
         picWaveForm.Image = drawImage
+        If OldImage IsNot Nothing Then OldImage.Dispose()
 
         GetGraphicsObject = Graphics.FromImage(drawImage)
 
