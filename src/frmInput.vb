@@ -36,7 +36,7 @@ Public Class frmInput
 
         ' The nine items give one to nine interfaces, that is two to ten layers, matching the ten
         ' rows of the layer grid.
-        For i = 1 To 9
+        For i = 1 To MAXINTERFACES
             comLayers.Items.Add(i.ToString)
         Next i
 
@@ -273,17 +273,17 @@ Public Class frmInput
             Exit Sub
         End If
         nOffset = Val(editOffset.Text)
-        ReDim nGeoSpac(24)
+        ReDim nGeoSpac(MAXPHONES)
         If optConst.Checked Then
             nCsntSpac = Val(editGeoInt.Text)
-            For i = 1 To 24
+            For i = 1 To MAXPHONES
                 ' nGeoSpac holds each geophone's distance from the shot, not the gap between
                 ' geophones. With offset 10 and interval 5, geophone 1 is at 10 and geophone 24 at
                 ' 10 + 23 × 5 = 125.
                 nGeoSpac(i) = nOffset + (i - 1) * nCsntSpac
             Next i
         ElseIf optVar.Checked Then
-            ReDim VarSpacing(24)
+            ReDim VarSpacing(MAXPHONES)
             With sprdInterval1.Sheets(0)
                 For i = 0 To .ColumnCount - 1
                     ' sprdInterval1 supplies intervals 1 to 12 and sprdInterval2 supplies
@@ -297,7 +297,7 @@ Public Class frmInput
                 Next i
             End With
             nGeoSpac(1) = nOffset
-            For i = 2 To 24
+            For i = 2 To MAXPHONES
                 ' Each position is the previous one plus the interval to its left.
                 ' VarSpacing(1..23) fills the 23 gaps between 24 geophones. With offset 10 and
                 ' first intervals 5 and 6, geophones 1 to 3 sit at 10, 15 and 21.
@@ -308,7 +308,7 @@ Public Class frmInput
         ' These arrays are sized for 24 geophones and nLayers columns, and index 0 is never used.
         ' Column 1 of RFRtimes and RFLtimes is shown as the direct ray, and columns 2 to nLayers
         ' as interfaces 1 to nInterfaces.
-        ReDim RFLtimes(24, nLayers), RFRtimes(24, nLayers), ArrivalTimes(24), nXcrit(nLayers), nLayNum(24)
+        ReDim RFLtimes(MAXPHONES, nLayers), RFRtimes(MAXPHONES, nLayers), ArrivalTimes(MAXPHONES), nXcrit(nLayers), nLayNum(MAXPHONES)
 
         ' With an accepted inversion, only reflection times are computed. RFRtimes, ArrivalTimes,
         ' nLayNum and nXcrit stay zero from the ReDim above.
@@ -411,7 +411,7 @@ Public Class frmInput
             Project.ConstGeoSpac = Val(editGeoInt.Text)
         ElseIf nSpacType = "V" Then
             ' Only intervals 1 to 23 exist. Index 24 is allocated but not written.
-            ReDim Project.VarSpac(24)
+            ReDim Project.VarSpac(MAXPHONES)
             For i = 1 To 23
                 Project.VarSpac(i) = VarSpacing(i)
             Next i
@@ -419,7 +419,7 @@ Public Class frmInput
 
         ' Thick and Depth have one entry per interface. Vel has one per layer, including the
         ' bottom layer.
-        ReDim Project.Vel(nLayers), Project.Thick(nInterfaces), Project.Depth(nInterfaces), Project.GeoSpacing(24)
+        ReDim Project.Vel(nLayers), Project.Thick(nInterfaces), Project.Depth(nInterfaces), Project.GeoSpacing(MAXPHONES)
 
         For i = 1 To nLayers
             ' The bottom layer gets a velocity only, because nThk has no entry for it.
@@ -437,14 +437,14 @@ Public Class frmInput
             Project.Depth(i) = Project.Depth(i - 1) + nThk(i)
         Next i
 
-        For i = 1 To 24
+        For i = 1 To MAXPHONES
             Project.GeoSpacing(i) = nGeoSpac(i)
         Next i
 
         ' Refraction arrays are written to Project only when refraction times were computed.
         If Not Project.NoRefract Then
-            ReDim Project.FirstArrivals(24), Project.RFR_Times(24, nLayers), Project.GeoLayNum(24), Project.CritDist(nLayers)
-            For i = 1 To 24
+            ReDim Project.FirstArrivals(MAXPHONES), Project.RFR_Times(MAXPHONES, nLayers), Project.GeoLayNum(MAXPHONES), Project.CritDist(nLayers)
+            For i = 1 To MAXPHONES
                 Project.FirstArrivals(i) = ArrivalTimes(i)
                 Project.GeoLayNum(i) = nLayNum(i)
                 For j = 1 To nLayers
@@ -456,8 +456,8 @@ Public Class frmInput
             Next i
         End If
 
-        ReDim Project.RFL_Times(24, nLayers)
-        For i = 1 To 24
+        ReDim Project.RFL_Times(MAXPHONES, nLayers)
+        For i = 1 To MAXPHONES
             For j = 1 To nLayers
                 Project.RFL_Times(i, j) = RFLtimes(i, j)
             Next j
@@ -1067,12 +1067,12 @@ Public Class frmInput
             .ColumnHeader.Cells(0, 1).Text = "Velocity"
             ' With 9 interfaces all 10 rows are layers, so a range starting at row nLayers would
             ' begin past the last row. In that case only the bottom thickness cell is locked.
-            If nInterfaces <> 9 Then
+            If nInterfaces <> MAXINTERFACES Then
                 .Cells(nInterfaces, 0).BackColor = Color.FromArgb(255, 255, 192)
                 .Cells(nInterfaces, 0).Locked = True
                 .Cells(nLayers, 0, .RowCount - 1, 1).BackColor = Color.FromArgb(255, 255, 192)
                 .Cells(nLayers, 0, .RowCount - 1, 1).Locked = True
-            ElseIf nInterfaces = 9 Then
+            ElseIf nInterfaces = MAXINTERFACES Then
                 .Cells(nInterfaces, 0).BackColor = Color.Yellow
                 .Cells(nInterfaces, 0).Locked = True
             End If
@@ -1097,13 +1097,13 @@ Public Class frmInput
         nCsntSpac = Project.ConstGeoSpac
         NoRefractionAnalysis = Project.NoRefract
 
-        ReDim nGeoSpac(24)
-        For i = 1 To 24
+        ReDim nGeoSpac(MAXPHONES)
+        For i = 1 To MAXPHONES
             nGeoSpac(i) = Project.GeoSpacing(i)
         Next i
 
         If nSpacType = "V" Then
-            ReDim VarSpacing(24)
+            ReDim VarSpacing(MAXPHONES)
             ' Only 23 intervals are stored.
             For i = 1 To 23
                 VarSpacing(i) = Project.VarSpac(i)
@@ -1120,8 +1120,8 @@ Public Class frmInput
         Next i
 
         If Not NoRefractionAnalysis Then
-            ReDim ArrivalTimes(24), nLayNum(24), RFRtimes(24, nLayers), nXcrit(nLayers)
-            For i = 1 To 24
+            ReDim ArrivalTimes(MAXPHONES), nLayNum(MAXPHONES), RFRtimes(MAXPHONES, nLayers), nXcrit(nLayers)
+            For i = 1 To MAXPHONES
                 ArrivalTimes(i) = Project.FirstArrivals(i)
                 nLayNum(i) = Project.GeoLayNum(i)
                 For j = 1 To nLayers
@@ -1134,8 +1134,8 @@ Public Class frmInput
             Next i
         End If
 
-        ReDim RFLtimes(24, nLayers)
-        For i = 1 To 24
+        ReDim RFLtimes(MAXPHONES, nLayers)
+        For i = 1 To MAXPHONES
             For j = 1 To nLayers
                 RFLtimes(i, j) = Project.RFL_Times(i, j)
             Next j

@@ -413,7 +413,7 @@ Public Class frmMain
             End If
 
             If nSpacing = "V" Then
-                ReDim nVarSpac(24)
+                ReDim nVarSpac(MAXPHONES)
                 For i = 1 To 23
                     Input(FileID, nVarSpac(i))      'inputs variable geophone intervals
                 Next
@@ -438,7 +438,7 @@ Public Class frmMain
                 Exit Sub
             End If
             ' Only 1 to 9 interfaces are accepted, so 2 to 10 layers.
-            If (nInterfaces < 1) Or (nInterfaces > 9) Then
+            If (nInterfaces < 1) Or (nInterfaces > MAXINTERFACES) Then
                 Result = "Number of INTERFACES exceeds maximum allowed!"
                 ChkErr = 1
                 MessageBox.Show(Result, "Error Reading File", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -552,16 +552,16 @@ Public Class frmMain
             Next
 
             ' GeoSpacing is used from index 1 to 24, one entry per geophone.
-            ReDim Project.GeoSpacing(24)                            'resizes variable
+            ReDim Project.GeoSpacing(MAXPHONES)                     'resizes variable
 
             If nSpacing = "C" Then
-                For i = 1 To 24                                     'computes geophone intervals
+                For i = 1 To MAXPHONES                              'computes geophone intervals
                     ' Geophone i lies at offset + (i - 1) * interval. Offset 10 and interval 5
                     ' give 10, 15, ... up to 125 for geophone 24.
                     Project.GeoSpacing(i) = nOffDist + ((i - 1) * nConstSpac)
                 Next
             ElseIf nSpacing = "V" Then
-                ReDim Project.VarSpac(24)
+                ReDim Project.VarSpac(MAXPHONES)
                 ' Variable spacing starts at the shot offset and adds the 23 intervals in turn.
                 ' Offset 10 with intervals 5 and 6 gives 10, 15, 21, and so on.
                 Project.GeoSpacing(1) = nOffDist
@@ -575,7 +575,7 @@ Public Class frmMain
             ' accepted. Reflection times below are always computed.
             If Not Project.NoRefract Then
                 'Redim variables
-                ReDim Project.FirstArrivals(24), Project.RFR_Times(24, nLayers), Project.GeoLayNum(24), Project.CritDist(nLayers)
+                ReDim Project.FirstArrivals(MAXPHONES), Project.RFR_Times(MAXPHONES, nLayers), Project.GeoLayNum(MAXPHONES), Project.CritDist(nLayers)
 
                 'Compute_Refraction_Times sub
                 'PASSED=Vel,Thick,Layers,GeoSpacing
@@ -590,7 +590,7 @@ Public Class frmMain
             End If
 
             'Redim variables
-            ReDim Project.RFL_Times(24, nLayers)
+            ReDim Project.RFL_Times(MAXPHONES, nLayers)
 
             'Compute_Reflection_Times Sub
             'PASSED=Vel,Thick,Layers,GeoSpacing

@@ -102,7 +102,7 @@ Public Class frmPltSeis
             ' of space above the first and below the last.
             Y_Inc = picSeis.ClientRectangle.Height / 25 : Strt_Y = Y_Inc : Y_Step = Strt_Y    ' Y_Step initialization                
             If optFor.Checked Then
-                For i = 1 To 24                                               ' For each seismogram line draw    
+                For i = 1 To MAXPHONES                                        ' For each seismogram line draw    
                     X1 = 0 : Y1 = Y_Step                                      ' traces if they meet geophone     
                     For j = 1 To SweepLen                                     ' with that seismogram line        
                         ' Trace values are used directly as screen points, with positive values
@@ -120,7 +120,7 @@ Public Class frmPltSeis
                     Y_Step = Y_Step + Y_Inc
                 Next
             ElseIf optRev.Checked Then
-                For i = 1 To 24                                               ' For each seismogram line draw    
+                For i = 1 To MAXPHONES                                        ' For each seismogram line draw    
                     X1 = 0 : Y1 = Y_Step                                      ' traces if they meet geophone     
                     For j = 1 To SweepLen
                         ' In Reverse, the top row shows channel 1, matching the plain i labels.
@@ -169,7 +169,7 @@ Public Class frmPltSeis
         ReDim SigRef(NumLamda)
         ' ReDim without Preserve zeroes the array on every draw, so earlier events never carry
         ' over into a redraw. Channels 1 to 24 and samples 1 to SweepLen are used; index 0 is not.
-        ReDim Trace(24, SweepLen)
+        ReDim Trace(MAXPHONES, SweepLen)
         ' Calculate Reflection Signature                                          
         For i = 1 To NumLamda
             ' (i - 1) / PtsPerMs is the time in ms into the signature. Subtracting 2 centres the
@@ -208,7 +208,7 @@ Public Class frmPltSeis
         End If
         ' If selected display refraction times                                  
         If RefrType = True Then
-            For i = 1 To 24 ' For each geophone display times.    
+            For i = 1 To MAXPHONES ' For each geophone display times.    
                 For j = 1 To Project.Layers   ' For each refractor         
                     Time = CSng(Project.RFR_Times(i, j))     ' Extract time                      
                     Call AssignWavelets(Time, NumLamda, i, SynSeisMod.SeisAmp, SigRef)
@@ -217,7 +217,7 @@ Public Class frmPltSeis
         End If
         ' If selected display reflection times                                   
         If ReflType = True Then
-            For i = 1 To 24           ' For each geophone trace display times.     
+            For i = 1 To MAXPHONES    ' For each geophone trace display times.     
                 ' This part handles all reflections with respect to a refractor     
                 ' and those reflections not associated with any refractors          
                 k = 1
@@ -232,14 +232,14 @@ Public Class frmPltSeis
         End If
         ' If selected display ground roll                                        
         If GRNDroll Then
-            For i = 1 To 24      ' For each geophone trace display ground roll    
+            For i = 1 To MAXPHONES ' For each geophone trace display ground roll    
                 Time = GrndSpeed * Project.GeoSpacing(i)
                 Call AssignWavelets(Time, GrndLen, i, SynSeisMod.GrndAmp, SigRoll)
             Next
         End If
         ' If selected display air wave                                           
         If AIRwave Then
-            For i = 1 To 24       ' For each geophone trace display air wave 
+            For i = 1 To MAXPHONES ' For each geophone trace display air wave 
                 Time = AirSpeed * Project.GeoSpacing(i)
                 Call AssignWavelets(Time, AirlLen, i, SynSeisMod.AirAmp, SigAir)
             Next
@@ -319,7 +319,7 @@ NextI:  Next
             PrntSeisOnly = True
         End If
         ' Vertical spacing between geophone traces     
-        Y_Inc = (SynSeisMod.yAxisIn) / 24
+        Y_Inc = (SynSeisMod.yAxisIn) / MAXPHONES
         ' Each screen sample becomes one print step. For example, 5.5 / 598 is about 0.0092 inch.
         SampInc = SynSeisMod.xAxisIn / SweepLen
         ' Spacing between seismogram readings.                
@@ -364,7 +364,7 @@ NextI:  Next
         Next
         ' Print the seismogram traces                                            
         If optFor.Checked Then
-            For i = 1 To 24
+            For i = 1 To MAXPHONES
                 TmpX = XAxisStrt : TmpY = Y_Step
                 For j = 1 To SweepLen
                     Xstrt = XAxisStrt + (j * SampInc)
@@ -382,7 +382,7 @@ NextI:  Next
                 Y_Step = Y_Step + Y_Inc
             Next
         ElseIf optRev.Checked Then
-            For i = 1 To 24
+            For i = 1 To MAXPHONES
                 TmpX = XAxisStrt : TmpY = Y_Step
                 For j = 1 To SweepLen
                     Xstrt = XAxisStrt + (j * SampInc)
@@ -453,7 +453,7 @@ PrntyAxis:
                              (Color.Black), StartX, StartY)
         ' Print geophone labels left of the seismogram                
         If optFor.Checked Then
-            For i = 1 To 24
+            For i = 1 To MAXPHONES
                 TmpInt = 25 - i
                 ' PadLeft keeps one-digit numbers right-aligned with two-digit ones.
                 Prnt = TmpInt.ToString("##").PadLeft(2)
@@ -463,7 +463,7 @@ PrntyAxis:
                 PrintString(e.Graphics, Prnt, AxisFont, Brushes.Black, StartX, StartY)
             Next
         ElseIf optRev.Checked Then
-            For i = 1 To 24
+            For i = 1 To MAXPHONES
                 Prnt = i.ToString("##").PadLeft(2)
                 SizeOfString = PrintedSize(e.Graphics, Prnt, AxisFont)
                 StartX = XAxisStrt - (1.2 * SizeOfString.Width)
@@ -513,7 +513,7 @@ PrntyAxis:
         Strt_X = picSeis.Left
         ' Label i lands at i grid steps below the top, matching trace baseline i.
         Strt_Y = picSeis.Top + GridInc
-        For GrndRoll = 1 To 24      ' Create the geophone numbers along vert. axis. 
+        For GrndRoll = 1 To MAXPHONES ' Create the geophone numbers along vert. axis. 
             If optFor.Checked Then
                 Num = CInt(25 - GrndRoll).ToString("##").PadLeft(2)
             ElseIf optRev.Checked Then
@@ -1018,7 +1018,7 @@ PrntyAxis:
         GridInc = picSeis.ClientRectangle.Height / 25
         Strt_X = picSeis.Left
         Strt_Y = picSeis.Top + GridInc
-        For i = 1 To 24
+        For i = 1 To MAXPHONES
             If optFor.Checked Then
                 Num = (25 - i).ToString("##")
             ElseIf optRev.Checked Then

@@ -101,7 +101,7 @@ Public Class frmReflectTD
             lblLayerNum.Visible = True
 
             'First check to see if the click was on a direct wave arrival:
-            For i = 1 To 24
+            For i = 1 To MAXPHONES
                 ' DirXY holds each direct-wave dot's position from the last PlotTDgraf (column 1 =
                 ' x, 2 = y) for geophones 1 to 24, in the same picture-box coordinates as e.X and
                 ' e.Y; row 0 is unused.
@@ -123,7 +123,7 @@ Public Class frmReflectTD
 
             'Then check to see if the click was on a reflected wave arrival:
             For n = 2 To (nFaces + 1)
-                For i = 1 To 24
+                For i = 1 To MAXPHONES
                     If e.X >= (GeoXY(n - 1, i, 1) - Delta) And e.X <= (GeoXY(n - 1, i, 1) + Delta) Then
                         If e.Y >= (GeoXY(n - 1, i, 2) - Delta) And e.Y <= (GeoXY(n - 1, i, 2) + Delta) Then
                             'Then report information for the selected geophone:
@@ -256,15 +256,15 @@ Public Class frmReflectTD
 
         'Initialize the geophone arrival time array, which is three-dimensional;
         'locations (N,X,Y), N = 1, 2, ... are the arrival points of the N-th reflections:
-        ReDim GeoXY(Project.Interfaces + 1, 24, 2)
+        ReDim GeoXY(Project.Interfaces + 1, MAXPHONES, 2)
 
         'Initialize the direct wave arrival array, which is two-dimensional:
-        ReDim DirXY(24, 2)
+        ReDim DirXY(MAXPHONES, 2)
 
         'Need to plot the direct wave first (it should be solid line):
         xLower = xOrigin
         yLower = yOrigin                                'msec (on y-axis) and distance (on x-axis)
-        For j = 1 To 24
+        For j = 1 To MAXPHONES
             ' Worked example: client width 600, MaxDist 240 and an offset of 60 give x = 150;
             ' client height 400, MaxTime 80 and a time of 20 give y = 400 - 100 = 300.
             xUpper = xOrigin + Me.picTD.ClientRectangle.Width * (Project.GeoSpacing(j) / MaxDist)
@@ -277,7 +277,7 @@ Public Class frmReflectTD
         Next j
 
         'Next plot the dots on the direct wave dissimination curve:
-        For j = 1 To 24
+        For j = 1 To MAXPHONES
             xLower = xOrigin + Me.picTD.ClientRectangle.Width * (Project.GeoSpacing(j) / MaxDist)
             yLower = yOrigin - Me.picTD.ClientRectangle.Height * (Project.RFL_Times(j, 1) / MaxTime)
             DirXY(j, 1) = xLower            'Save coordinates in array for later use
@@ -299,7 +299,7 @@ Public Class frmReflectTD
             yLower = yOrigin - Me.picTD.ClientRectangle.Height * (Project.RFL_Times(1, nLayer) / MaxTime)
 
             'Then the rest of the offsets when necessary:
-            For j = 2 To 24
+            For j = 2 To MAXPHONES
                 xUpper = xOrigin + Me.picTD.ClientRectangle.Width * (Project.GeoSpacing(j) / MaxDist)
                 yUpper = yOrigin - Me.picTD.ClientRectangle.Height * (Project.RFL_Times(j, nLayer) / MaxTime)
                 g.DrawLine(LGPen, xLower, yLower, xUpper, yUpper)
@@ -308,7 +308,7 @@ Public Class frmReflectTD
             Next j
 
             'Last, plot the dots on the dissimination curve:
-            For j = 1 To 24
+            For j = 1 To MAXPHONES
                 xLower = xOrigin + Me.picTD.ClientRectangle.Width * (Project.GeoSpacing(j) / MaxDist)
                 yLower = yOrigin - Me.picTD.ClientRectangle.Height * (Project.RFL_Times(j, nLayer) / MaxTime)
                 GeoXY(nLayer - 1, j, 1) = xLower            'Save coordinates in array for later use
@@ -333,10 +333,10 @@ Public Class frmReflectTD
 
         'This function examines the layer arrival time data and returns the maximum value.
         'Its value should be slightly greater than that value, to accomondate all points:
-        Dim MaxTime As Single = Project.RFL_Times(24, 1)  'Max time occurs on the 24th geophone,
+        Dim MaxTime As Single = Project.RFL_Times(MAXPHONES, 1) 'Max time occurs on the 24th geophone,
         'on the direct wave or on one of the reflections plotted beside it:
         For nLayer As Integer = 2 To Project.Layers
-            If Project.RFL_Times(24, nLayer) > MaxTime Then MaxTime = Project.RFL_Times(24, nLayer)
+            If Project.RFL_Times(MAXPHONES, nLayer) > MaxTime Then MaxTime = Project.RFL_Times(MAXPHONES, nLayer)
         Next nLayer
 
         If MaxTime <= 10.0! Then
@@ -394,7 +394,7 @@ Public Class frmReflectTD
 
         'Now label the distance axis starting at the IP and working to the right.
         'Set the max number of tic marks and compute the tic spacing:
-        MaxDist = Project.GeoSpacing(24)
+        MaxDist = Project.GeoSpacing(MAXPHONES)
         DistScale = MaxDist / nTicMarks
         SpacePixels = Me.picTD.ClientRectangle.Width / nTicMarks
 
@@ -818,7 +818,7 @@ Public Class frmReflectTD
         'Plot the direct wave first (it should be solid line):
         xLower = xAxis
         yLower = yAxis                                 'msec (on y-axis) and inches (on x-axis)
-        For j = 1 To 24
+        For j = 1 To MAXPHONES
             ' The curve stops at the first geophone whose time exceeds MaxTime; later geophones
             ' are not drawn even if their times are lower.
             If Project.RFL_Times(j, 1) > MaxTime Then Exit For      'Determines whether the time-distance info exceeds the max time
@@ -831,7 +831,7 @@ Public Class frmReflectTD
 
         'Next plot the dots on the direct wave dissimination curve:
         Const QuikDot As Single = 0.05!
-        For j = 1 To 24
+        For j = 1 To MAXPHONES
             If Project.RFL_Times(j, 1) > MaxTime Then Exit For
             xUpper = xAxis + xAxisIn * (Project.GeoSpacing(j) / MaxDist)
             yUpper = yAxis - yAxisIn * (Project.RFL_Times(j, 1) / MaxTime)
@@ -852,7 +852,7 @@ Public Class frmReflectTD
             yLower = yAxis - yAxisIn * (Project.RFL_Times(1, n) / MaxTime)
 
             'Then the rest of the offsets when necessary:
-            For j = 2 To 24
+            For j = 2 To MAXPHONES
                 If Project.RFL_Times(j, n) > MaxTime Then Exit For
                 xUpper = xAxis + xAxisIn * (Project.GeoSpacing(j) / MaxDist)
                 yUpper = yAxis - yAxisIn * (Project.RFL_Times(j, n) / MaxTime)
@@ -864,7 +864,7 @@ Public Class frmReflectTD
             Next j
 
             'Finally, plot the dots on the reflected wave dissimination curve:
-            For j = 1 To 24
+            For j = 1 To MAXPHONES
                 If Project.RFL_Times(j, n) > MaxTime Then Exit For
                 xUpper = xAxis + xAxisIn * (Project.GeoSpacing(j) / MaxDist)
                 yUpper = yAxis - yAxisIn * (Project.RFL_Times(j, n) / MaxTime)

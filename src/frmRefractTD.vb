@@ -165,7 +165,7 @@ Public Class frmRefractTD
             Me.lblArrTime.Visible = True
             Me.lblLayerNum.Visible = True
 
-            For i = 1 To 24
+            For i = 1 To MAXPHONES
                 ' The hit box is ±iBuffer px around each stored centre, matching the marker size,
                 ' and the first geophone matched wins. A click that hits no geophone still shows
                 ' the panels, with their previous text.
@@ -288,9 +288,9 @@ Public Class frmRefractTD
         ' The last segment has no computed crossover. It ends at geophone 24, the farthest one, at
         ' that geophone's picked arrival. When there is only one layer, this overwrites the values
         ' set above.
-        Xcross(Interfaces) = Project.GeoSpacing(24)
+        Xcross(Interfaces) = Project.GeoSpacing(MAXPHONES)
 
-        Tcross(Interfaces) = Project.FirstArrivals(24)
+        Tcross(Interfaces) = Project.FirstArrivals(MAXPHONES)
     End Sub
 
     Private Sub PlotTDgraf()
@@ -300,7 +300,7 @@ Public Class frmRefractTD
 
         Dim GeoSize As New Size(6, 6)
 
-        ReDim GeoXY(24, 2)
+        ReDim GeoXY(MAXPHONES, 2)
         ' Time zero is at the bottom of the picture box, so times are plotted upward by
         ' subtracting from the client height.
         Dim TPltPnt As Single = picTD.ClientSize.Height
@@ -321,7 +321,7 @@ Public Class frmRefractTD
                 pY = pY1
             End If
         Next i
-        For i = 1 To 24
+        For i = 1 To MAXPHONES
             pX = picTD.ClientSize.Width * (Project.GeoSpacing(i) / MaxDist)
             pY = TPltPnt - (picTD.ClientSize.Height * (Project.FirstArrivals(i) / MaxTime))
             ' GeoXY keeps each geophone's pixel centre, in picture-box client coordinates, for the
@@ -387,7 +387,7 @@ Public Class frmRefractTD
 
     Private Function GetMaxTime() As Single
         Dim TmpDt As Single = 0
-        For i = 1 To 24
+        For i = 1 To MAXPHONES
             If TmpDt < Project.FirstArrivals(i) Then
                 TmpDt = Project.FirstArrivals(i)
             End If
@@ -395,7 +395,7 @@ Public Class frmRefractTD
         ' Rounds the largest arrival down to a multiple of 10, then adds 10 only if geophone 24's
         ' arrival is above that. For example, a largest arrival of 143 at geophone 24 gives 150.
         TmpDt = Int(TmpDt / 10) * 10
-        If TmpDt < Project.FirstArrivals(24) Then
+        If TmpDt < Project.FirstArrivals(MAXPHONES) Then
             TmpDt = TmpDt + 10
         End If
         GetMaxTime = TmpDt
@@ -423,7 +423,7 @@ Public Class frmRefractTD
         g.DrawLine(pen, ax0, ay0, _
                             ax0 + picTD.ClientSize.Width, ay0)
 
-        MaxDist = Project.GeoSpacing(24)
+        MaxDist = Project.GeoSpacing(MAXPHONES)
         ' Ten equal divisions. For example, a GeoSpacing(24) of 230 gives the labels 0.0, 23.0 …
         ' 230.0.
         DistScale = MaxDist / Axis
@@ -680,7 +680,7 @@ Public Class frmRefractTD
                 y1 = ty - (yAxisIn * (Tcross(i) / MaxTime))
                 If x1 > tx + xAxisIn Then
                     x1 = tx + xAxisIn
-                    y1 = ty - (yAxisIn * (Project.FirstArrivals(24) / MaxTime))
+                    y1 = ty - (yAxisIn * (Project.FirstArrivals(MAXPHONES) / MaxTime))
                 End If
                 e.Graphics.DrawLine(New Pen(PltColors(i - 1), 0.02), x0, y0, x1, y1)
                 x0 = x1
@@ -690,7 +690,7 @@ Public Class frmRefractTD
 
         Dim Layer As Integer
 
-        For i = 1 To 24
+        For i = 1 To MAXPHONES
             x0 = tx + (xAxisIn * (Project.GeoSpacing(i) / MaxDist))
             y0 = ty - (yAxisIn * (Project.FirstArrivals(i) / MaxTime))
             GeoX = x0 - Offset
