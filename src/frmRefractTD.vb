@@ -198,10 +198,9 @@ Public Class frmRefractTD
         ReDim Slope(Interfaces), Intercept(Layers), Xcross(Interfaces), Tcross(Interfaces), _
         Tcrit(Layers)
 
-        Dim Vn1, Vn2, Term, Term2, Term3 As Single
-        Dim Vi, Vj, Thk, K, V1, V2 As Single
-        Dim Vd, Term1 As Single
-        Dim f, Ditr As Single
+        Dim Vn1, Term2, Term3 As Single
+        Dim Vj, Thk, V1 As Single
+        Dim Ditr As Single
 
         For i = 1 To Interfaces
             Slope(i) = 1 / Project.Vel(i)
@@ -220,9 +219,8 @@ Public Class frmRefractTD
             Next j
             Intercept(i) = Ditr * 1000
         Next i
-        Dim TimA, Timb As Single
+        Dim TimA As Single
         TimA = 0
-        TimB = 0
         For i = 1 To Layers
             Vn1 = Project.Vel(i + 1)
 
@@ -406,7 +404,7 @@ Public Class frmRefractTD
         Dim bntk As Integer = 6 'No. of px for short tick marks
         Dim pen As New Pen(Color.Black, 1)
         Dim g As Graphics = Me.CreateGraphics
-        Dim strDist, strDistTitle As String
+        Dim strDist As String
         Dim fntAxis As New Font("Microsoft Sans Serif", 8, FontStyle.Bold)
         Dim fntTitles As New Font("Microsoft Sans Serif", 10, FontStyle.Bold)
         If Project.Units = "E" Then
@@ -455,12 +453,9 @@ Public Class frmRefractTD
         Dim pen As New Pen(Color.Black, 1)
         Dim g As Graphics = Me.CreateGraphics
         Dim strTime As String
-        Dim bnd As Integer
         Dim fntAxis As New Font("Microsoft Sans Serif", 8, FontStyle.Bold)
         Dim fntTitles As New Font("Microsoft Sans Serif", 10, FontStyle.Bold)
         Dim bnt As Integer = 6 'No. of px for short tick marks
-
-        bnd = Project.Interfaces
 
         MaxTime = GetMaxTime()
         ' Each branch picks a tick step and makes MaxTime a whole number of steps plus one spare.
@@ -535,16 +530,16 @@ Public Class frmRefractTD
         ' bottom to top, so its anchor goes half the string length below the centre.
         tx2 = ax0 - bnt - (i2 * 1.5) - ssize.Height
         ssize = g.MeasureString(yTitle, fntTitles)
-        Dim j As Integer = picTD.Top + ((picTD.Height + ssize.Width) / 2)
-        g.TranslateTransform(tx2, j)
+        ty2 = picTD.Top + ((picTD.Height + ssize.Width) / 2)
+        g.TranslateTransform(tx2, ty2)
         g.RotateTransform(270)
         g.DrawString(yTitle, fntTitles, New SolidBrush(Color.Black), 0, 0)
         tx2 = ax0 + picTD.Width + bnt + (1.5 * i2) + ssize.Height
         ' Rotating 90° reads top to bottom, so here the anchor goes half the string length above
         ' the centre.
-        j = picTD.Top + ((picTD.Height - ssize.Width) / 2)
+        ty2 = picTD.Top + ((picTD.Height - ssize.Width) / 2)
         g.ResetTransform()
-        g.TranslateTransform(tx2, j)
+        g.TranslateTransform(tx2, ty2)
         g.RotateTransform(90)
         g.DrawString(yTitle, fntTitles, New SolidBrush(Color.Black), 0, 0)
         g.ResetTransform()
@@ -606,7 +601,7 @@ Public Class frmRefractTD
 
         Dim bns As Integer = 10
         Dim t As Integer
-        Dim tx, ty, tx1, ty1, xwd, ytk, xtk As Single
+        Dim tx, ty, tx1, ty1, ytk, xtk As Single
         Dim strTime As String
         tx = px
         ty = py + yAxisIn
@@ -647,10 +642,10 @@ Public Class frmRefractTD
 
         bns = 10
         Dim d As Integer
-        ytk = xAxisIn / bns
+        xtk = xAxisIn / bns
         py = ty
         For d = 0 To bns
-            px = tx + (d * ytk)
+            px = tx + (d * xtk)
             e.Graphics.DrawLine(pen0, px, py, px, py + a)
             ' The labels reuse DistScale from the screen axis, so the printed and on-screen
             ' distance ticks agree.
@@ -774,7 +769,6 @@ Public Class frmRefractTD
         Dim RLegend As Rectangle
         Dim RgapV As Integer
         Dim strLayer As String
-        Dim j, k As Integer
         Dim fnt As New Font("Arial", 10, FontStyle.Regular)
         Dim g As Graphics = Me.CreateGraphics
         Dim ssize As SizeF = g.MeasureString("O", fnt)
@@ -785,9 +779,8 @@ Public Class frmRefractTD
         ' The box allows one row per interface plus two spare rows, with rows spaced 1.25 line
         ' heights apart.
         RLegend.Height = RgapV * (Project.Interfaces + 2)
-        Dim Pnt0_X, pnt0_Y, Pnt1_X, Pnt1_Y, TxtMrg As Single
+        Dim Pnt0_X, Pnt0_Y, Pnt1_X, Pnt1_Y As Single
         Dim TxtPntX, TxtPntY As Integer
-        Dim strVel, strThick As String
         Pnt0_X = RLegend.X + 25
         Pnt0_Y = RLegend.Y + RgapV
         g.DrawRectangle(New Pen(Color.Black, 1), RLegend)

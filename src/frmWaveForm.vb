@@ -13,7 +13,6 @@ Public Class frmWaveForm
     Dim RecordTime As Single
     Dim SigTrace() As Integer
     Dim HzConv As Single
-    Dim seisHz As Single, airHz As Single, grndHz As Single
     Dim SeisSig As Boolean
     Dim tmpSeisFreq As Single
     Dim tmpSeisAmp As Integer
@@ -74,8 +73,6 @@ Public Class frmWaveForm
         Dim Amp As Integer
         Dim WaveTime As Single
         Dim Sigma As Single
-        Dim leftEdge As Single
-        Dim rightEdge As Single
         Dim SincSize As Integer
         Dim SincPt() As Single
         Dim NewIndex As Integer
@@ -149,7 +146,7 @@ Public Class frmWaveForm
         Dim ScaleText As String
         Dim grTime As Graphics = Me.CreateGraphics()
         Dim XaxisX0 As Single, XaxisY0 As Single
-        Dim XaxisX1 As Single, XaxisY1 As Single
+        Dim XaxisX1 As Single
         Dim xLine As Single, yLine As Single
         Dim xStart As Integer, yStart As Integer
         Dim AxisFont As New Font("Arial", 8, FontStyle.Bold)
