@@ -66,7 +66,7 @@ Public Class frmRefractTD
 
     End Sub
 
-    Private Sub frmRefractTD1_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles MyBase.Paint
+    Private Sub frmRefractTD_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles MyBase.Paint
         Try
             ' Order matters. DrawTimeAxis sets MaxTime, TimeScale and TimeTicks, DrawDistanceAxis
             ' sets MaxDist, DistScale and xTitle, and PlotTDgraf needs all of them. Printing
@@ -188,25 +188,25 @@ Public Class frmRefractTD
         'Computes the critical point, the intercept point, and the crossover
         'point
 
-        Dim Interfaces As Integer = Project.Layers
-        Dim Layers As Integer = Interfaces - 1
+        Dim nLayers As Integer = Project.Layers
+        Dim nInterfaces As Integer = nLayers - 1
 
         ' Index 0 is never used. Slope, Xcross and Tcross run 1..Project.Layers, and Intercept and
         ' Tcrit run 1..Project.Layers-1, one per refracting interface. Vel must be nonzero and
         ' each deeper velocity must exceed those above it; otherwise the square roots below get
         ' negative arguments and the results become NaN.
-        ReDim Slope(Interfaces), Intercept(Layers), Xcross(Interfaces), Tcross(Interfaces), _
-        Tcrit(Layers)
+        ReDim Slope(nLayers), Intercept(nInterfaces), Xcross(nLayers), Tcross(nLayers), _
+        Tcrit(nInterfaces)
 
         Dim Vn1, Term2, Term3 As Single
         Dim Vj, Thk, V1 As Single
         Dim Ditr As Single
 
-        For i = 1 To Interfaces
+        For i = 1 To nLayers
             Slope(i) = 1 / Project.Vel(i)
         Next i
 
-        For i = 1 To Layers
+        For i = 1 To nInterfaces
             Vn1 = Project.Vel(i + 1)
             Ditr = 0
             For j = 1 To i
@@ -221,7 +221,7 @@ Public Class frmRefractTD
         Next i
         Dim TimA As Single
         TimA = 0
-        For i = 1 To Layers
+        For i = 1 To nInterfaces
             Vn1 = Project.Vel(i + 1)
 
             TimA = 0
@@ -237,7 +237,7 @@ Public Class frmRefractTD
         Next i
 
         'Begin loop to calculate the crossover point for each layer
-        For i = 1 To Layers
+        For i = 1 To nInterfaces
             If i = 1 Then
                 Thk = Project.Thick(i)
                 Vj = Project.Vel(i)
@@ -268,7 +268,7 @@ Public Class frmRefractTD
         ' The first crossover lies on the direct-wave line, so its time is distance times 1/V1 in
         ' ms. For example, 25.8 × (1/500) × 1000 = 51.6.
         Tcross(1) = Xcross(1) * Slope(1) * 1000
-        For i = 2 To Layers
+        For i = 2 To nInterfaces
             Term2 = 0
             Vn1 = Project.Vel(i + 1)
             Term3 = Xcross(i) / Vn1
@@ -286,9 +286,9 @@ Public Class frmRefractTD
         ' The last segment has no computed crossover. It ends at geophone 24, the farthest one, at
         ' that geophone's picked arrival. When there is only one layer, this overwrites the values
         ' set above.
-        Xcross(Interfaces) = Project.GeoSpacing(MAXPHONES)
+        Xcross(nLayers) = Project.GeoSpacing(MAXPHONES)
 
-        Tcross(Interfaces) = Project.FirstArrivals(MAXPHONES)
+        Tcross(nLayers) = Project.FirstArrivals(MAXPHONES)
     End Sub
 
     Private Sub PlotTDgraf()
@@ -301,9 +301,9 @@ Public Class frmRefractTD
         ReDim GeoXY(MAXPHONES, 2)
         ' Time zero is at the bottom of the picture box, so times are plotted upward by
         ' subtracting from the client height.
-        Dim TPltPnt As Single = picTD.ClientSize.Height
+        Dim yOrigin As Single = picTD.ClientSize.Height
         Dim pX As Single = 0
-        Dim pY As Single = TPltPnt
+        Dim pY As Single = yOrigin
         Dim pX1, pY1 As Single
 
         For i = 1 To Project.Layers
@@ -313,7 +313,7 @@ Public Class frmRefractTD
             Dim xTmp As Single = picTD.ClientSize.Width * (Xcross(i) / MaxDist)
             If xTmp <= picTD.ClientSize.Width Then
                 pX1 = picTD.ClientSize.Width * (Xcross(i) / MaxDist)
-                pY1 = TPltPnt - (picTD.ClientSize.Height * (Tcross(i) / MaxTime))
+                pY1 = yOrigin - (picTD.ClientSize.Height * (Tcross(i) / MaxTime))
                 g.DrawLine(New Pen(PltColors(i - 1), 2), pX, pY, pX1, pY1)
                 pX = pX1
                 pY = pY1
@@ -321,7 +321,7 @@ Public Class frmRefractTD
         Next i
         For i = 1 To MAXPHONES
             pX = picTD.ClientSize.Width * (Project.GeoSpacing(i) / MaxDist)
-            pY = TPltPnt - (picTD.ClientSize.Height * (Project.FirstArrivals(i) / MaxTime))
+            pY = yOrigin - (picTD.ClientSize.Height * (Project.FirstArrivals(i) / MaxTime))
             ' GeoXY keeps each geophone's pixel centre, in picture-box client coordinates, for the
             ' right-click hit test. The 6×6 marker is drawn 3 px either side of it.
             GeoXY(i, 1) = pX
@@ -344,15 +344,15 @@ Public Class frmRefractTD
             If picTD.ClientSize.Width * (Xcross(i) / MaxDist) <= _
             picTD.ClientSize.Width Then
                 pX = 0
-                pY = TPltPnt - (picTD.ClientSize.Height * (Intercept(i) / MaxTime))
+                pY = yOrigin - (picTD.ClientSize.Height * (Intercept(i) / MaxTime))
                 ' The intercept line runs from Intercept(i) on the time axis to the critical point
                 ' (CritDist(i+1), Tcrit(i)). The second line continues from there to the
                 ' crossover.
                 pX1 = picTD.ClientSize.Width * (Project.CritDist(i + 1) / MaxDist)
-                pY1 = TPltPnt - (picTD.ClientSize.Height * (Tcrit(i) / MaxTime))
+                pY1 = yOrigin - (picTD.ClientSize.Height * (Tcrit(i) / MaxTime))
                 g.DrawLine(PenDash, pX, pY, pX1, pY1)
                 pX = picTD.ClientSize.Width * (Xcross(i) / MaxDist)
-                pY = TPltPnt - (picTD.ClientSize.Height * (Tcross(i) / MaxTime))
+                pY = yOrigin - (picTD.ClientSize.Height * (Tcross(i) / MaxTime))
                 g.DrawLine(PenCros, pX1, pY1, pX, pY)
             End If
         Next i
@@ -361,7 +361,7 @@ Public Class frmRefractTD
         ' The legend samples are placed at 60–70% of the width, and 15% and 10% of the height
         ' above the bottom.
         pX = picTD.ClientSize.Width * 0.6
-        pY = TPltPnt - (picTD.ClientSize.Height * 0.15)
+        pY = yOrigin - (picTD.ClientSize.Height * 0.15)
         pX1 = picTD.ClientSize.Width * 0.7
         g.DrawLine(PenCros, pX, pY, pX1, pY)
         StrX = pX1 + 6
@@ -369,7 +369,7 @@ Public Class frmRefractTD
         StrY = pY - (strSize.Height / 2)
         g.DrawString("Critical Distance", fnt, New SolidBrush(Color.Black), StrX, StrY)
         pX = picTD.ClientSize.Width * 0.6
-        pY = TPltPnt - (picTD.ClientSize.Height * 0.1)
+        pY = yOrigin - (picTD.ClientSize.Height * 0.1)
         pX1 = picTD.ClientSize.Width * 0.7
         g.DrawLine(PenDash, pX, pY, pX1, pY)
         StrX = pX1 + 6
@@ -400,8 +400,8 @@ Public Class frmRefractTD
     End Function
 
     Private Sub DrawDistanceAxis()
-        Dim Axis As Integer = 10 'Number of axis subdivisions (maximum)
-        Dim bntk As Integer = 6 'No. of px for short tick marks
+        Dim nTicMarks As Integer = 10 'Number of axis subdivisions (maximum)
+        Dim TicLen As Integer = 6 'No. of px for short tick marks
         Dim pen As New Pen(Color.Black, 1)
         Dim g As Graphics = Me.CreateGraphics
         Dim strDist As String
@@ -417,25 +417,25 @@ Public Class frmRefractTD
         ' Half the difference between outer and client width is the border on each side. Adding it
         ' lines the axis, drawn on the form itself, up with the picture box client area.
         Dim ax0 As Single = picTD.Left + (picTD.Width - picTD.ClientSize.Width) / 2
-        Dim ay0 As Single = picTD.Top + picTD.Height + (bntk / 2)
+        Dim ay0 As Single = picTD.Top + picTD.Height + (TicLen / 2)
         g.DrawLine(pen, ax0, ay0, _
                             ax0 + picTD.ClientSize.Width, ay0)
 
         MaxDist = Project.GeoSpacing(MAXPHONES)
         ' Ten equal divisions. For example, a GeoSpacing(24) of 230 gives the labels 0.0, 23.0 …
         ' 230.0.
-        DistScale = MaxDist / Axis
-        Dim axwd As Single = picTD.ClientSize.Width / Axis
+        DistScale = MaxDist / nTicMarks
+        Dim axwd As Single = picTD.ClientSize.Width / nTicMarks
         Dim ax As Single
 
-        For i = 0 To Axis
+        For i = 0 To nTicMarks
             ax = ax0 + i * axwd
             g.DrawLine(pen, ax, ay0, ax, _
-                            ay0 + bntk)
+                            ay0 + TicLen)
             strDist = Format(i * DistScale, "###0.0")
             Dim ssize As SizeF = g.MeasureString(strDist, fntAxis)
             Dim tx As Integer = ax - (ssize.Width / 2)
-            Dim ty As Integer = ay0 + bntk + (ssize.Height * 0.25)
+            Dim ty As Integer = ay0 + TicLen + (ssize.Height * 0.25)
             g.DrawString(strDist, fntAxis, New SolidBrush(Color.Black), tx, ty)
         Next i
         Dim tx2, ty2 As Integer
@@ -455,7 +455,7 @@ Public Class frmRefractTD
         Dim strTime As String
         Dim fntAxis As New Font("Microsoft Sans Serif", 8, FontStyle.Bold)
         Dim fntTitles As New Font("Microsoft Sans Serif", 10, FontStyle.Bold)
-        Dim bnt As Integer = 6 'No. of px for short tick marks
+        Dim TicLen As Integer = 6 'No. of px for short tick marks
 
         MaxTime = GetMaxTime()
         ' Each branch picks a tick step and makes MaxTime a whole number of steps plus one spare.
@@ -490,12 +490,12 @@ Public Class frmRefractTD
             MaxTime = TimeTicks * TimeScale
         End If
 
-        Dim ax0 As Single = picTD.Left - (bnt / 2)
+        Dim ax0 As Single = picTD.Left - (TicLen / 2)
         Dim ay0 As Single = picTD.Top + picTD.Height - _
                             ((picTD.Height - picTD.ClientSize.Height) / 2)
         g.DrawLine(pen, ax0, ay0, ax0, _
                             ay0 - picTD.ClientSize.Height)
-        Dim ax1 As Single = ax0 + picTD.Width + bnt
+        Dim ax1 As Single = ax0 + picTD.Width + TicLen
         Dim ay1 As Single = ay0
         g.DrawLine(pen, ax1, ay1, ax1, ay1 - picTD.ClientSize.Height)
         ' TimeTicks is at least 1 in every branch, so this never divides by zero.
@@ -504,37 +504,37 @@ Public Class frmRefractTD
 
         For i = 0 To TimeTicks
             strTime = Format(TimeScale * i, "###0.0")
-            ax0 = picTD.Left - (bnt / 2)
+            ax0 = picTD.Left - (TicLen / 2)
             ay0 = picTD.Top + picTD.Height - _
                   ((picTD.Height - picTD.ClientSize.Height) / 2)
             ay0 = ay0 - (i * ayht)
-            g.DrawLine(pen, ax0, ay0, ax0 - bnt, ay0)
+            g.DrawLine(pen, ax0, ay0, ax0 - TicLen, ay0)
             ssize = g.MeasureString(strTime, fntAxis)
-            Dim tx As Integer = ax0 - ssize.Width - (bnt * 1.5)
+            Dim tx As Integer = ax0 - ssize.Width - (TicLen * 1.5)
             Dim ty As Integer = ay0 - (ssize.Height / 2)
             g.DrawString(strTime, fntAxis, New SolidBrush(Color.Black), tx, ty)
-            ax1 = ax0 + picTD.Width + bnt
+            ax1 = ax0 + picTD.Width + TicLen
             ay1 = picTD.Top + picTD.Height - _
                   ((picTD.Height - picTD.ClientSize.Height) / 2)
             ay1 = ay1 - (i * ayht)
-            g.DrawLine(pen, ax1, ay1, ax1 + bnt, ay1)
-            tx = ax1 + bnt
+            g.DrawLine(pen, ax1, ay1, ax1 + TicLen, ay1)
+            tx = ax1 + TicLen
             ty = ay1 - (ssize.Height / 2)
             g.DrawString(strTime, fntAxis, New SolidBrush(Color.Black), tx, ty)
         Next i
 
         yTitle = "Time (ms)"
         Dim tx2, ty2 As Integer
-        Dim i2 As Integer = ssize.Width
-        ' i2 is the width of the last, topmost tick label. Rotating 270° makes the title read
-        ' bottom to top, so its anchor goes half the string length below the centre.
-        tx2 = ax0 - bnt - (i2 * 1.5) - ssize.Height
+        Dim LabelWidth As Integer = ssize.Width
+        ' LabelWidth is the width of the last, topmost tick label. Rotating 270° makes the title
+        ' read bottom to top, so its anchor goes half the string length below the centre.
+        tx2 = ax0 - TicLen - (LabelWidth * 1.5) - ssize.Height
         ssize = g.MeasureString(yTitle, fntTitles)
         ty2 = picTD.Top + ((picTD.Height + ssize.Width) / 2)
         g.TranslateTransform(tx2, ty2)
         g.RotateTransform(270)
         g.DrawString(yTitle, fntTitles, New SolidBrush(Color.Black), 0, 0)
-        tx2 = ax0 + picTD.Width + bnt + (1.5 * i2) + ssize.Height
+        tx2 = ax0 + picTD.Width + TicLen + (1.5 * LabelWidth) + ssize.Height
         ' Rotating 90° reads top to bottom, so here the anchor goes half the string length above
         ' the centre.
         ty2 = picTD.Top + ((picTD.Height - ssize.Width) / 2)
@@ -551,11 +551,11 @@ Public Class frmRefractTD
 
     Private Sub PrntTDgraf(ByVal e As System.Drawing.Printing.PrintPageEventArgs)
 
-        Dim fnt As New Font("Arial", 14, FontStyle.Bold)
-        Dim FntTmp As New Font("Arial", 12, FontStyle.Bold)
-        Dim fnt12 As New Font("Arial", 10, FontStyle.Bold)
+        Dim fBig As New Font("Arial", 14, FontStyle.Bold)
+        Dim fMed As New Font("Arial", 12, FontStyle.Bold)
+        Dim fTiny As New Font("Arial", 10, FontStyle.Bold)
 
-        Dim a As Single = 0.05  'axis dash length
+        Dim TicLen As Single = 0.05  'axis dash length
 
         Dim pen0 As New Pen(Color.Black, 0.01)
         Dim pen1 As New Pen(Color.Gray, 0.015)
@@ -587,10 +587,10 @@ Public Class frmRefractTD
         End If
 
         Dim ttl As String = "Refraction Time-Distance Curve"
-        Dim sz As SizeF = PrintedSize(e.Graphics, ttl, fnt)
+        Dim sz As SizeF = PrintedSize(e.Graphics, ttl, fBig)
         Dim px As Single = LMarg + ((pw - sz.Width) / 2)
         Dim py As Single = TMarg
-        PrintString(e.Graphics, ttl, fnt, Brushes.Black, px, py)
+        PrintString(e.Graphics, ttl, fBig, Brushes.Black, px, py)
 
         ' The plot box is centred across the printable width and starts two title-heights below
         ' the top margin.
@@ -599,7 +599,7 @@ Public Class frmRefractTD
 
         e.Graphics.DrawRectangle(pen0, px, py, xAxisIn, yAxisIn)
 
-        Dim bns As Integer = 10
+        Dim nTicMarks As Integer = 10
         Dim t As Integer
         Dim tx, ty, tx1, ty1, ytk, xtk As Single
         Dim strTime As String
@@ -611,54 +611,54 @@ Public Class frmRefractTD
             strTime = Format(TimeScale * t, "###0.0")
             px = tx
             py = ty - (t * ytk)
-            e.Graphics.DrawLine(pen0, px, py, px - a, py)
-            sz = PrintedSize(e.Graphics, strTime, fnt12)
-            tx1 = px - sz.Width - a
+            e.Graphics.DrawLine(pen0, px, py, px - TicLen, py)
+            sz = PrintedSize(e.Graphics, strTime, fTiny)
+            tx1 = px - sz.Width - TicLen
             ty1 = py - (sz.Height / 2)
-            PrintString(e.Graphics, strTime, fnt12, New SolidBrush(Color.Black), tx1, ty1)
+            PrintString(e.Graphics, strTime, fTiny, New SolidBrush(Color.Black), tx1, ty1)
             px = tx + xAxisIn
             py = ty - (t * ytk)
-            e.Graphics.DrawLine(pen0, px, py, px + a, py)
-            sz = PrintedSize(e.Graphics, strTime, fnt12)
-            tx1 = px + a
+            e.Graphics.DrawLine(pen0, px, py, px + TicLen, py)
+            sz = PrintedSize(e.Graphics, strTime, fTiny)
+            tx1 = px + TicLen
             ty1 = py - (sz.Height / 2)
-            PrintString(e.Graphics, strTime, fnt12, New SolidBrush(Color.Black), tx1, ty1)
+            PrintString(e.Graphics, strTime, fTiny, New SolidBrush(Color.Black), tx1, ty1)
         Next t
 
-        Dim i2 As Single = sz.Width
-        sz = PrintedSize(e.Graphics, "Time (ms)", FntTmp)
-        tx1 = tx - (2 * a) - i2 - sz.Height
+        Dim LabelWidth As Single = sz.Width
+        sz = PrintedSize(e.Graphics, "Time (ms)", fMed)
+        tx1 = tx - (2 * TicLen) - LabelWidth - sz.Height
         ty1 = ty - ((yAxisIn - sz.Width) / 2)
         e.Graphics.TranslateTransform(tx1, ty1)
         e.Graphics.RotateTransform(270)
-        PrintString(e.Graphics, "Time (ms)", FntTmp, New SolidBrush(Color.Black), 0, 0)
-        tx1 = tx + xAxisIn + (2 * a) + i2 + sz.Height
+        PrintString(e.Graphics, "Time (ms)", fMed, New SolidBrush(Color.Black), 0, 0)
+        tx1 = tx + xAxisIn + (2 * TicLen) + LabelWidth + sz.Height
         ty1 = ty - ((yAxisIn + sz.Width) / 2)
         e.Graphics.ResetTransform()
         e.Graphics.TranslateTransform(tx1, ty1)
         e.Graphics.RotateTransform(90)
-        PrintString(e.Graphics, "Time (ms)", FntTmp, New SolidBrush(Color.Black), 0, 0)
+        PrintString(e.Graphics, "Time (ms)", fMed, New SolidBrush(Color.Black), 0, 0)
         e.Graphics.ResetTransform()
 
-        bns = 10
+        nTicMarks = 10
         Dim d As Integer
-        xtk = xAxisIn / bns
+        xtk = xAxisIn / nTicMarks
         py = ty
-        For d = 0 To bns
+        For d = 0 To nTicMarks
             px = tx + (d * xtk)
-            e.Graphics.DrawLine(pen0, px, py, px, py + a)
+            e.Graphics.DrawLine(pen0, px, py, px, py + TicLen)
             ' The labels reuse DistScale from the screen axis, so the printed and on-screen
             ' distance ticks agree.
             strTime = Format(d * DistScale, "###0.0")
-            sz = PrintedSize(e.Graphics, strTime, fnt12)
+            sz = PrintedSize(e.Graphics, strTime, fTiny)
             tx1 = px - (sz.Width / 2)
-            ty1 = ty + a + (sz.Height * 0.25)
-            PrintString(e.Graphics, strTime, fnt12, New SolidBrush(Color.Black), tx1, ty1)
+            ty1 = ty + TicLen + (sz.Height * 0.25)
+            PrintString(e.Graphics, strTime, fTiny, New SolidBrush(Color.Black), tx1, ty1)
         Next d
-        sz = PrintedSize(e.Graphics, xTitle, FntTmp)
+        sz = PrintedSize(e.Graphics, xTitle, fMed)
         tx1 = tx + ((xAxisIn - sz.Width) / 2)
         ty1 = ty + (1.5 * sz.Height)
-        PrintString(e.Graphics, xTitle, FntTmp, New SolidBrush(Color.Black), tx1, ty1)
+        PrintString(e.Graphics, xTitle, fMed, New SolidBrush(Color.Black), tx1, ty1)
 
         Dim GeoWidth As Single = 0.05
         Dim GeoHeight As Single = 0.05
@@ -715,26 +715,26 @@ Public Class frmRefractTD
         x1 = tx + (xAxisIn * 0.7)
         e.Graphics.DrawLine(pen2, x0, y0, x1, y0)
         tx1 = x1 + 0.1
-        sz = PrintedSize(e.Graphics, "Critical Distance", fnt12)
+        sz = PrintedSize(e.Graphics, "Critical Distance", fTiny)
         ty1 = y0 - (sz.Height / 2)
-        PrintString(e.Graphics, "Critical Distance", fnt12, _
+        PrintString(e.Graphics, "Critical Distance", fTiny, _
                               New SolidBrush(Color.Black), tx1, ty1)
         x0 = tx + (xAxisIn * 0.6)
         y0 = ty - (yAxisIn * 0.1)
         x1 = tx + (xAxisIn * 0.7)
         e.Graphics.DrawLine(pen1, x0, y0, x1, y0)
         tx1 = x1 + 0.1
-        sz = PrintedSize(e.Graphics, "Intercept Time", fnt12)
+        sz = PrintedSize(e.Graphics, "Intercept Time", fTiny)
         ty1 = y0 - (sz.Height / 2)
-        PrintString(e.Graphics, "Intercept Time", fnt12, _
+        PrintString(e.Graphics, "Intercept Time", fTiny, _
                               New SolidBrush(Color.Black), tx1, ty1)
 
         pen0.Dispose()
         pen1.Dispose()
         pen2.Dispose()
-        FntTmp.Dispose()
-        fnt.Dispose()
-        fnt12.Dispose()
+        fMed.Dispose()
+        fBig.Dispose()
+        fTiny.Dispose()
 
         If PrntTDOnly Then
             Exit Sub
