@@ -61,7 +61,7 @@ Public Class frmReflectTD
 
     End Sub
 
-    Private Sub RelectTD1_Paint(ByVal sender As Object, _
+    Private Sub frmReflectTD_Paint(ByVal sender As Object, _
                             ByVal e As System.Windows.Forms.PaintEventArgs) Handles MyBase.Paint
         ' The order matters: DrawTimeAxis sets MaxTime and nFaces, DrawDistanceAxis sets MaxDist,
         ' DistScale and xTitle, and PlotTDgraf divides by MaxTime and MaxDist. Printing and the
@@ -700,22 +700,22 @@ Public Class frmReflectTD
         Dim Left As Single = 1.0
         Dim Bottom As Single = 1.0
         Dim Top As Single = 1.0
-        Dim w, tW As Single
+        Dim w, h As Single
         'Now set page margins and orientation for selected printer:
         If PrintDoc.DefaultPageSettings.Landscape = False Then
             With PrintDoc.DefaultPageSettings.PaperSize
                 ' PaperSize is in hundredths of an inch: Letter in portrait (850 by 1100) gives w
-                ' = 8.5 - 2 = 6.5 and tW = 11 - 2 = 9 inches, and landscape swaps these to 9 and
+                ' = 8.5 - 2 = 6.5 and h = 11 - 2 = 9 inches, and landscape swaps these to 9 and
                 ' 6.5.
                 w = .Width / 100 - Left - Right                 'Width of portrait page
-                tW = .Height / 100 - Top - Bottom               'Height of portrait page
+                h = .Height / 100 - Top - Bottom                'Height of portrait page
             End With
 
         ElseIf PrintDoc.DefaultPageSettings.Landscape = True Then
             ' NOTE: In landscape mode, the width and height are inverted...
             With PrintDoc.DefaultPageSettings.PaperSize        'Do NOT invert left/right & top/bottom
                 w = .Height / 100 - Left - Right                'Width on landscape page
-                tW = .Width / 100 - Top - Bottom                'Height on landscape page
+                h = .Width / 100 - Top - Bottom                 'Height on landscape page
             End With
             ' Setting PrntTDOnly here means a landscape page always stops after the legend,
             ' without the information box.
@@ -726,20 +726,20 @@ Public Class frmReflectTD
         Dim s As String = "Reflection Time-Distance Curve"
         Dim sSS As SizeF
         sSS = PrintedSize(e.Graphics, s, fBig)
-        Dim Upper As Single = Left + (w - sSS.Width) / 2
-        Dim Lower As Single = Top
-        PrintString(e.Graphics, s, fBig, Brushes.Black, Upper, Lower)
+        Dim xPos As Single = Left + (w - sSS.Width) / 2
+        Dim yPos As Single = Top
+        PrintString(e.Graphics, s, fBig, Brushes.Black, xPos, yPos)
 
         'First draw the strip-chart plot border:
-        Upper = Left + (w - xAxisIn) / 2
+        xPos = Left + (w - xAxisIn) / 2
         ' The plot border starts two caption heights below the top margin and is centred across
         ' the usable width w.
-        Lower = Top + (sSS.Height * 2)
-        e.Graphics.DrawRectangle(UsePen, Upper, Lower, xAxisIn, yAxisIn)
+        yPos = Top + (sSS.Height * 2)
+        e.Graphics.DrawRectangle(UsePen, xPos, yPos, xAxisIn, yAxisIn)
 
         Dim xAxis, yAxis As Single           'Lower left corner of time-distance plot
-        xAxis = Upper
-        yAxis = Lower + yAxisIn
+        xAxis = xPos
+        yAxis = yPos + yAxisIn
         'Draw the distance scale and label it:
         Dim nMax As Integer = 10
         ' nMax = 10 matches nTicMarks in DrawDistanceAxis, which is what makes j * DistScale the
@@ -756,16 +756,16 @@ Public Class frmReflectTD
             'Next, label the tic mark:
             dtAxis = Format((j * DistScale), "###0.0")
             dtSS = PrintedSize(e.Graphics, dtAxis, fTiny)                      'Measure string
-            Upper = xSpacing - (dtSS.Width / 2)
-            Lower = ySpacing + tY + dtSS.Height * 0.25!
-            PrintString(e.Graphics, dtAxis, fTiny, New SolidBrush(Color.Black), Upper, Lower)
+            xPos = xSpacing - (dtSS.Width / 2)
+            yPos = ySpacing + tY + dtSS.Height * 0.25!
+            PrintString(e.Graphics, dtAxis, fTiny, New SolidBrush(Color.Black), xPos, yPos)
         Next j
 
         'Now label the x-axis (distance axis):
         dtSS = PrintedSize(e.Graphics, xTitle, fMed)                           'Measure string
-        Upper = xAxis + (xAxisIn - dtSS.Width) / 2
-        Lower = ySpacing + 1.25! * dtSS.Height
-        PrintString(e.Graphics, xTitle, fMed, New SolidBrush(Color.Black), Upper, Lower)
+        xPos = xAxis + (xAxisIn - dtSS.Width) / 2
+        yPos = ySpacing + 1.25! * dtSS.Height
+        PrintString(e.Graphics, xTitle, fMed, New SolidBrush(Color.Black), xPos, yPos)
 
         'Draw the timewise scale and label it (just as for the distance scale), with the
         'tics of the screen's time axis, which ends at MaxTime:
@@ -933,7 +933,7 @@ Public Class frmReflectTD
         Dim fTitle As New Font("Arial", 10, FontStyle.Regular)
         Dim SymSpace As Single = 0.45                   'Spacing between legend symbols
         ' The legend row sits 0.75 inch below the bottom of the plot.
-        Lower = yAxis + 0.75!
+        yPos = yAxis + 0.75!
         ' The cases must run in order because xUpper accumulates: the direct wave is at xAxis,
         ' interface 1 is 0.7 inch to its right, and each later one another 0.45 inch, so interface
         ' 2 sits at xAxis + 1.15. Only n up to 10 has a case, so interfaces past 9 get no legend
@@ -946,13 +946,13 @@ Public Class frmReflectTD
                     'Direct wave arrival is red:
                     xUpper = xAxis
                     xCenter = xUpper - (QuikDot / 2)
-                    yCenter = Lower - (QuikDot / 2)
+                    yCenter = yPos - (QuikDot / 2)
                     e.Graphics.FillRectangle(Brushes.Red, xCenter, yCenter, DotWidth, DotHeight)
 
                     'Next label it:
                     dtSS = PrintedSize(e.Graphics, "Direct", fTitle)           'Measure string
                     xt1 = xUpper + 0.1!
-                    yt1 = Lower - dtSS.Height / 2
+                    yt1 = yPos - dtSS.Height / 2
                     PrintString(e.Graphics, "Direct", fTitle, New SolidBrush(Color.Red), xt1, yt1)
 
                 Case 2
@@ -964,13 +964,13 @@ Public Class frmReflectTD
                     xUpper += 0.7!
 
                     xCenter = xUpper - (QuikDot / 2)
-                    yCenter = Lower - (QuikDot / 2)
+                    yCenter = yPos - (QuikDot / 2)
                     e.Graphics.FillRectangle(MyBrush, xCenter, yCenter, DotWidth, DotHeight)
 
                     'Next label it:
                     dtSS = PrintedSize(e.Graphics, "1", fTitle)                'Measure string
                     xt1 = xUpper + 0.1!
-                    yt1 = Lower - dtSS.Height / 2
+                    yt1 = yPos - dtSS.Height / 2
                     PrintString(e.Graphics, "1", fTitle, MyBrush, xt1, yt1)
 
                 Case 3
@@ -979,13 +979,13 @@ Public Class frmReflectTD
                     MyPen = New Pen(PltColors(n - 1), 0.01)
                     xUpper += SymSpace
                     xCenter = xUpper - (QuikDot / 2)
-                    yCenter = Lower - (QuikDot / 2)
+                    yCenter = yPos - (QuikDot / 2)
                     e.Graphics.DrawEllipse(MyPen, xCenter, yCenter, DotWidth, DotHeight)
 
                     'Next label it:
                     dtSS = PrintedSize(e.Graphics, "2", fTitle)                'Measure string
                     xt1 = xUpper + 0.1
-                    yt1 = Lower - dtSS.Height / 2
+                    yt1 = yPos - dtSS.Height / 2
                     PrintString(e.Graphics, "2", fTitle, MyBrush, xt1, yt1)
 
                 Case 4
@@ -994,13 +994,13 @@ Public Class frmReflectTD
                     MyPen = New Pen(PltColors(n - 1), 0.01)
                     xUpper += SymSpace
                     xCenter = xUpper - (QuikDot / 2)
-                    yCenter = Lower - (QuikDot / 2)
+                    yCenter = yPos - (QuikDot / 2)
                     e.Graphics.FillEllipse(MyBrush, xCenter, yCenter, DotWidth, DotHeight)
 
                     'Next label it:
                     dtSS = PrintedSize(e.Graphics, "3", fTitle)                'Measure string
                     xt1 = xUpper + 0.1!
-                    yt1 = Lower - dtSS.Height / 2
+                    yt1 = yPos - dtSS.Height / 2
                     PrintString(e.Graphics, "3", fTitle, MyBrush, xt1, yt1)
 
                 Case 5
@@ -1009,15 +1009,15 @@ Public Class frmReflectTD
                     MyPen = New Pen(PltColors(n - 1), 0.01)
                     xUpper += SymSpace
 
-                    e.Graphics.DrawLine(MyPen, xUpper, Lower - SmallDot, xUpper + SmallDot, Lower)
-                    e.Graphics.DrawLine(MyPen, xUpper + SmallDot, Lower, xUpper, Lower + SmallDot)
-                    e.Graphics.DrawLine(MyPen, xUpper, Lower + SmallDot, xUpper - SmallDot, Lower)
-                    e.Graphics.DrawLine(MyPen, xUpper - SmallDot, Lower, xUpper, Lower - SmallDot)
+                    e.Graphics.DrawLine(MyPen, xUpper, yPos - SmallDot, xUpper + SmallDot, yPos)
+                    e.Graphics.DrawLine(MyPen, xUpper + SmallDot, yPos, xUpper, yPos + SmallDot)
+                    e.Graphics.DrawLine(MyPen, xUpper, yPos + SmallDot, xUpper - SmallDot, yPos)
+                    e.Graphics.DrawLine(MyPen, xUpper - SmallDot, yPos, xUpper, yPos - SmallDot)
 
                     'Next label it:
                     dtSS = PrintedSize(e.Graphics, "4", fTitle)                'Measure string
                     xt1 = xUpper + 0.1!
-                    yt1 = Lower - dtSS.Height / 2
+                    yt1 = yPos - dtSS.Height / 2
                     PrintString(e.Graphics, "4", fTitle, MyBrush, xt1, yt1)
 
                 Case 6
@@ -1025,15 +1025,15 @@ Public Class frmReflectTD
                     MyBrush = New SolidBrush(PltColors(n - 1))
                     MyPen = New Pen(PltColors(n - 1), 0.01)
                     xUpper += SymSpace
-                    e.Graphics.DrawLine(MyPen, xUpper, Lower - SmallDot, xUpper - SmallDot, Lower + SmallDot)
-                    e.Graphics.DrawLine(MyPen, xUpper - SmallDot, Lower + SmallDot, xUpper + SmallDot, Lower + SmallDot)
-                    e.Graphics.DrawLine(MyPen, xUpper + SmallDot, Lower + SmallDot, xUpper, Lower - SmallDot)
-                    e.Graphics.DrawLine(MyPen, xUpper + SmallDot, Lower, xUpper, Lower - SmallDot)
+                    e.Graphics.DrawLine(MyPen, xUpper, yPos - SmallDot, xUpper - SmallDot, yPos + SmallDot)
+                    e.Graphics.DrawLine(MyPen, xUpper - SmallDot, yPos + SmallDot, xUpper + SmallDot, yPos + SmallDot)
+                    e.Graphics.DrawLine(MyPen, xUpper + SmallDot, yPos + SmallDot, xUpper, yPos - SmallDot)
+                    e.Graphics.DrawLine(MyPen, xUpper + SmallDot, yPos, xUpper, yPos - SmallDot)
 
                     'Next label it:
                     dtSS = PrintedSize(e.Graphics, "5", fTitle)                'Measure string
                     xt1 = xUpper + 0.1!
-                    yt1 = Lower - dtSS.Height / 2
+                    yt1 = yPos - dtSS.Height / 2
                     PrintString(e.Graphics, "5", fTitle, MyBrush, xt1, yt1)
 
                 Case 7
@@ -1041,16 +1041,16 @@ Public Class frmReflectTD
                     MyBrush = New SolidBrush(PltColors(n - 1))
                     MyPen = New Pen(PltColors(n - 1), 0.01)
                     xUpper += SymSpace
-                    e.Graphics.DrawLine(MyPen, xUpper, Lower + SmallDot, xUpper, Lower - SmallDot)
-                    e.Graphics.DrawLine(MyPen, xUpper + SmallDot, Lower + SmallDot, xUpper - SmallDot, Lower - SmallDot)
-                    e.Graphics.DrawLine(MyPen, xUpper - SmallDot, Lower - SmallDot, xUpper + SmallDot, Lower - SmallDot)
-                    e.Graphics.DrawLine(MyPen, xUpper + SmallDot, Lower - SmallDot, xUpper, Lower + SmallDot)
-                    e.Graphics.DrawLine(MyPen, xUpper + SmallDot, Lower, xUpper, Lower - SmallDot)
+                    e.Graphics.DrawLine(MyPen, xUpper, yPos + SmallDot, xUpper, yPos - SmallDot)
+                    e.Graphics.DrawLine(MyPen, xUpper + SmallDot, yPos + SmallDot, xUpper - SmallDot, yPos - SmallDot)
+                    e.Graphics.DrawLine(MyPen, xUpper - SmallDot, yPos - SmallDot, xUpper + SmallDot, yPos - SmallDot)
+                    e.Graphics.DrawLine(MyPen, xUpper + SmallDot, yPos - SmallDot, xUpper, yPos + SmallDot)
+                    e.Graphics.DrawLine(MyPen, xUpper + SmallDot, yPos, xUpper, yPos - SmallDot)
 
                     'Next label it:
                     dtSS = PrintedSize(e.Graphics, "6", fTitle)                'Measure string
                     xt1 = xUpper + 0.1!
-                    yt1 = Lower - dtSS.Height / 2
+                    yt1 = yPos - dtSS.Height / 2
                     PrintString(e.Graphics, "6", fTitle, MyBrush, xt1, yt1)
 
                 Case 8
@@ -1058,14 +1058,14 @@ Public Class frmReflectTD
                     MyBrush = New SolidBrush(PltColors(n - 1))
                     MyPen = New Pen(PltColors(n - 1), 0.01)
                     xUpper += SymSpace
-                    e.Graphics.DrawLine(MyPen, xUpper - SmallDot, Lower, xUpper + SmallDot, Lower)
-                    e.Graphics.DrawLine(MyPen, xUpper, Lower + SmallDot, xUpper, Lower - SmallDot)
-                    e.Graphics.DrawLine(MyPen, xUpper + SmallDot, Lower, xUpper, Lower - SmallDot)
+                    e.Graphics.DrawLine(MyPen, xUpper - SmallDot, yPos, xUpper + SmallDot, yPos)
+                    e.Graphics.DrawLine(MyPen, xUpper, yPos + SmallDot, xUpper, yPos - SmallDot)
+                    e.Graphics.DrawLine(MyPen, xUpper + SmallDot, yPos, xUpper, yPos - SmallDot)
 
                     'Next label it:
                     dtSS = PrintedSize(e.Graphics, "7", fTitle)                'Measure string
                     xt1 = xUpper + 0.1!
-                    yt1 = Lower - dtSS.Height / 2
+                    yt1 = yPos - dtSS.Height / 2
                     PrintString(e.Graphics, "7", fTitle, MyBrush, xt1, yt1)
 
                 Case 9
@@ -1073,14 +1073,14 @@ Public Class frmReflectTD
                     MyBrush = New SolidBrush(PltColors(n - 1))
                     MyPen = New Pen(PltColors(n - 1), 0.01)
                     xUpper += SymSpace
-                    e.Graphics.DrawLine(MyPen, xUpper - SmallDot, Lower - SmallDot, xUpper + SmallDot, Lower + SmallDot)
-                    e.Graphics.DrawLine(MyPen, xUpper - SmallDot, Lower + SmallDot, xUpper + SmallDot, Lower - SmallDot)
-                    e.Graphics.DrawLine(MyPen, xUpper + SmallDot, Lower, xUpper, Lower - SmallDot)
+                    e.Graphics.DrawLine(MyPen, xUpper - SmallDot, yPos - SmallDot, xUpper + SmallDot, yPos + SmallDot)
+                    e.Graphics.DrawLine(MyPen, xUpper - SmallDot, yPos + SmallDot, xUpper + SmallDot, yPos - SmallDot)
+                    e.Graphics.DrawLine(MyPen, xUpper + SmallDot, yPos, xUpper, yPos - SmallDot)
 
                     'Next label it:
                     dtSS = PrintedSize(e.Graphics, "8", fTitle)                'Measure string
                     xt1 = xUpper + 0.1!
-                    yt1 = Lower - dtSS.Height / 2
+                    yt1 = yPos - dtSS.Height / 2
                     PrintString(e.Graphics, "8", fTitle, MyBrush, xt1, yt1)
 
                 Case 10
@@ -1088,16 +1088,16 @@ Public Class frmReflectTD
                     MyBrush = New SolidBrush(PltColors(n - 1))
                     MyPen = New Pen(PltColors(n - 1), 0.01)
                     xUpper += SymSpace
-                    e.Graphics.DrawLine(MyPen, xUpper - SmallDot, Lower, xUpper + SmallDot, Lower)
-                    e.Graphics.DrawLine(MyPen, xUpper, Lower + SmallDot, xUpper, Lower - SmallDot)
-                    e.Graphics.DrawLine(MyPen, xUpper - SmallDot, Lower - SmallDot, xUpper + SmallDot, Lower + SmallDot)
-                    e.Graphics.DrawLine(MyPen, xUpper - SmallDot, Lower + SmallDot, xUpper + SmallDot, Lower - SmallDot)
-                    e.Graphics.DrawLine(MyPen, xUpper + SmallDot, Lower, xUpper, Lower - SmallDot)
+                    e.Graphics.DrawLine(MyPen, xUpper - SmallDot, yPos, xUpper + SmallDot, yPos)
+                    e.Graphics.DrawLine(MyPen, xUpper, yPos + SmallDot, xUpper, yPos - SmallDot)
+                    e.Graphics.DrawLine(MyPen, xUpper - SmallDot, yPos - SmallDot, xUpper + SmallDot, yPos + SmallDot)
+                    e.Graphics.DrawLine(MyPen, xUpper - SmallDot, yPos + SmallDot, xUpper + SmallDot, yPos - SmallDot)
+                    e.Graphics.DrawLine(MyPen, xUpper + SmallDot, yPos, xUpper, yPos - SmallDot)
 
                     'Next label it:
                     dtSS = PrintedSize(e.Graphics, "9", fTitle)                'Measure string
                     xt1 = xUpper + 0.1!
-                    yt1 = Lower - dtSS.Height / 2
+                    yt1 = yPos - dtSS.Height / 2
                     PrintString(e.Graphics, "9", fTitle, MyBrush, xt1, yt1)
 
             End Select
