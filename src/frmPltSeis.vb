@@ -59,7 +59,7 @@ Public Class frmPltSeis
         ' in a time series that will represent the synthetic seismogram trace. These points  
         ' will be used to plot the seismogram.                                               
         Dim TmpPen As New Pen(Color.Black, 1)
-        Dim GrndRoll, GeoNum As Integer, g As Graphics
+        Dim LineNum, NumLines As Integer, g As Graphics
         Dim AxisPen As New Pen(Color.LightGray, 1)
 
         Try
@@ -83,20 +83,20 @@ Public Class frmPltSeis
             g.Clear(picSeis.BackColor)                                      ' Clear seismogram window          
             ' Count of grid lines. With a delay, the last lines can fall past the right edge; the
             ' bitmap clips them.
-            GeoNum = CInt(SweepTime / IncLine)                              ' Draw lines every IncLine msecs.
+            NumLines = CInt(SweepTime / IncLine)                            ' Draw lines every IncLine msecs.
             Y1 = picSeis.ClientRectangle.Height : Y2 = 0                    ' Sweep from top of screen to bottom screen
             If DelayTime <> 0 Then                                          ' If delay time then                   
-                ' GrndRoll counts grid lines here, not ground roll. Example: DelayTime 130 and
+                ' LineNum counts grid lines. Example: DelayTime 130 and
                 ' IncLine 25 give Int(5.2) + 1 = 6, so the first line is at 150 ms, drawn 598 *
                 ' 20 / 500 = 23.9 points from the left.
-                GrndRoll = CInt(Int(DelayTime / IncLine)) + 1             ' start at the first line that follows the trace start  
+                LineNum = CInt(Int(DelayTime / IncLine)) + 1              ' start at the first line that follows the trace start  
             Else
-                GrndRoll = 1
+                LineNum = 1
             End If
-            For i = 1 To GeoNum
-                X1 = (picSeis.ClientRectangle.Width * (IncLine * GrndRoll - DelayTime) / SweepTime)
+            For i = 1 To NumLines
+                X1 = (picSeis.ClientRectangle.Width * (IncLine * LineNum - DelayTime) / SweepTime)
                 g.DrawLine(AxisPen, X1, Y1, X1, Y2)
-                GrndRoll = GrndRoll + 1
+                LineNum = LineNum + 1
             Next
             ' A height of 25 steps puts the 24 trace baselines at 1 to 24 steps, leaving one step
             ' of space above the first and below the last.
@@ -156,7 +156,7 @@ Public Class frmPltSeis
         ' values of the different source generated frequencies                      
         Dim Tmp As Single, NumLamda As Integer
         Dim Time As Single
-        Dim GrndLen, AirlLen As Integer, AirSpeed As Single, GrndSpeed As Single
+        Dim GrndLen, AirLen As Integer, AirSpeed As Single, GrndSpeed As Single
 
         ' Calculate Important Values                                              
         SweepLen = picSeis.ClientRectangle.Width      ' Screen points per line                    
@@ -199,9 +199,9 @@ Public Class frmPltSeis
             ' every air wave time is 0, and AssignWavelets draws nothing.
             If Project.Units = "E" Then AirSpeed = 0.9196925
             If Project.Units = "M" Then AirSpeed = 3.0165913
-            AirlLen = CInt(Int(SynSeisMod.AirLamda * PtsPerMs + 1))
-            ReDim SigAir(AirlLen)
-            For i = 1 To AirlLen
+            AirLen = CInt(Int(SynSeisMod.AirLamda * PtsPerMs + 1))
+            ReDim SigAir(AirLen)
+            For i = 1 To AirLen
                 Tmp = (i - 1) / PtsPerMs * SynSeisMod.AirFreq - 2
                 SigAir(i) = Math.Sin((Math.PI * Tmp) / 2) / (Math.PI * Tmp)
             Next
@@ -210,7 +210,7 @@ Public Class frmPltSeis
         If RefrType = True Then
             For i = 1 To MAXPHONES ' For each geophone display times.    
                 For j = 1 To Project.Layers   ' For each refractor         
-                    Time = CSng(Project.RFR_Times(i, j))     ' Extract time                      
+                    Time = Project.RFR_Times(i, j)           ' Extract time                      
                     Call AssignWavelets(Time, NumLamda, i, SynSeisMod.SeisAmp, SigRef)
                 Next
             Next
@@ -225,7 +225,7 @@ Public Class frmPltSeis
                 ' 1) is drawn only in reflection-only mode.
                 If RefrType = True Then k = 2
                 For j = k To Project.Layers    ' For each reflector layer        
-                    Time = CSng(Project.RFL_Times(i, j))
+                    Time = Project.RFL_Times(i, j)
                     Call AssignWavelets(Time, NumLamda, i, SynSeisMod.SeisAmp, SigRef)
                 Next
             Next
@@ -241,7 +241,7 @@ Public Class frmPltSeis
         If AIRwave Then
             For i = 1 To MAXPHONES ' For each geophone trace display air wave 
                 Time = AirSpeed * Project.GeoSpacing(i)
-                Call AssignWavelets(Time, AirlLen, i, SynSeisMod.AirAmp, SigAir)
+                Call AssignWavelets(Time, AirLen, i, SynSeisMod.AirAmp, SigAir)
             Next
         End If
     End Sub
@@ -277,14 +277,14 @@ NextI:  Next
         ' is printed and the calculation summary is also, if selected.                   
         Dim TmpPen As Pen
         Dim TextWidth, TickLen As Single, TmpInt As Integer, i As Integer
-        Dim Prnt As String, TitleFont As New Font("Arial", 14 / 1, FontStyle.Bold)
-        Dim LabelFont As New Font("Arial", 12 / 1, FontStyle.Bold), GrndRoll, NumLines As Integer
-        Dim AxisFont As New Font("Arial", 10 / 1, FontStyle.Bold), Ind As String
-        Dim XAxisStrt, YAxisStrt, PrntHt, XAxisOffset As Single, MarginWidth As Single
+        Dim Prnt As String, TitleFont As New Font("Arial", 14, FontStyle.Bold)
+        Dim LabelFont As New Font("Arial", 12, FontStyle.Bold), LineNum, NumLines As Integer
+        Dim AxisFont As New Font("Arial", 10, FontStyle.Bold), Title As String
+        Dim XAxisStrt, YAxisStrt, PrntHt, marginBottom As Single, marginLeft As Single
         Dim PrntWd, SampInc, TraceHt, datum As Single
         Dim TmpX, TmpY, Xstrt, Ystrt, TickY As Single, SizeOfString As SizeF
         Dim AxisPen As Pen, StartX, StartY As Single
-        Dim marginBottom, marginTop As Single
+        Dim marginRight, marginTop As Single
 
         TickLen = 0.05
         TraceHt = 1 / 4
@@ -297,23 +297,22 @@ NextI:  Next
         e.Graphics.PageUnit = GraphicsUnit.Inch
 
         ' Set Page Offset
-        MarginWidth = PrintDoc.DefaultPageSettings.Margins.Left / 100
-        ' marginBottom holds the right margin; it is subtracted from the width.
-        marginBottom = PrintDoc.DefaultPageSettings.Margins.Right / 100
+        marginLeft = PrintDoc.DefaultPageSettings.Margins.Left / 100
+        marginRight = PrintDoc.DefaultPageSettings.Margins.Right / 100
         marginTop = PrintDoc.DefaultPageSettings.Margins.Top / 100
-        XAxisOffset = (PrintDoc.DefaultPageSettings.Margins.Bottom / 100)
+        marginBottom = (PrintDoc.DefaultPageSettings.Margins.Bottom / 100)
         If PrintDoc.DefaultPageSettings.Landscape = False Then
             ' Example: Letter portrait at 850 by 1100 with 100 margins gives PrntWd 6.5 and PrntHt
             ' 9 inches.
             PrntWd = PrintDoc.DefaultPageSettings.PaperSize.Width / 100 _
-                   - MarginWidth - marginBottom
+                   - marginLeft - marginRight
             PrntHt = PrintDoc.DefaultPageSettings.PaperSize.Height / 100 _
-                   - marginTop - XAxisOffset
+                   - marginTop - marginBottom
         ElseIf PrintDoc.DefaultPageSettings.Landscape = True Then
             PrntWd = PrintDoc.DefaultPageSettings.PaperSize.Height / 100 _
-                   - MarginWidth - marginBottom
+                   - marginLeft - marginRight
             PrntHt = PrintDoc.DefaultPageSettings.PaperSize.Width / 100 _
-                   - marginTop - XAxisOffset
+                   - marginTop - marginBottom
             ' A landscape page forces seismogram-only output, and PrntSeisOnly stays True until
             ' optSeisShortRept is selected again.
             PrntSeisOnly = True
@@ -325,12 +324,12 @@ NextI:  Next
         ' Spacing between seismogram readings.                
 
         ' Display seismogram title                                                
-        XAxisStrt = MarginWidth + ((PrntWd - SynSeisMod.xAxisIn) / 2)
+        XAxisStrt = marginLeft + ((PrntWd - SynSeisMod.xAxisIn) / 2)
         YAxisStrt = marginTop
         ' Position at top of page without margin               
         Prnt = "Synthetic Seismogram"
         SizeOfString = PrintedSize(e.Graphics, Prnt, TitleFont)
-        StartX = MarginWidth + ((PrntWd - SizeOfString.Width) / 2)
+        StartX = marginLeft + ((PrntWd - SizeOfString.Width) / 2)
         StartY = marginTop
         PrintString(e.Graphics, Prnt, TitleFont, Brushes.Black, StartX, StartY)
         ' Position at top of page with margin                  
@@ -344,9 +343,9 @@ NextI:  Next
         ' When delay time print correct beginning of the        
         If DelayTime <> 0 Then                ' first time line for seismogram      
             ' Int truncates, as on the screen plot.
-            GrndRoll = CInt(Int(DelayTime / IncLine) + 1) ' Initialize first time line   
+            LineNum = CInt(Int(DelayTime / IncLine) + 1) ' Initialize first time line   
         Else
-            GrndRoll = 1
+            LineNum = 1
         End If
 
         ' Print the lighter lines across seismogram              
@@ -354,12 +353,12 @@ NextI:  Next
         AxisPen.DashStyle = Drawing2D.DashStyle.Dot
         NumLines = CInt(SweepTime / IncLine)
         For i = 1 To NumLines
-            TmpX = XAxisStrt + ((SynSeisMod.xAxisIn * (IncLine * GrndRoll - _
+            TmpX = XAxisStrt + ((SynSeisMod.xAxisIn * (IncLine * LineNum - _
                    DelayTime)) / SweepTime)
-            ' GrndRoll advances only when a line fits, and lines beyond the axis end are skipped.
+            ' LineNum advances only when a line fits, and lines beyond the axis end are skipped.
             If TmpX <= XAxisStrt + SynSeisMod.xAxisIn Then
                 e.Graphics.DrawLine(AxisPen, TmpX, Ystrt, TmpX, TmpY)
-                GrndRoll = GrndRoll + 1
+                LineNum = LineNum + 1
             End If
         Next
         ' Print the seismogram traces                                            
@@ -405,19 +404,19 @@ NextI:  Next
             ' and IncNum 50 give Int(2.4) + 1 = 3, so the first label is 150. A delay of 100
             ' gives a first label of 100.
             If DelayTime Mod IncNum = 0 Then
-                GrndRoll = CInt(DelayTime / IncNum)
+                LineNum = CInt(DelayTime / IncNum)
                 NumLines = NumLines + 1
             Else
-                GrndRoll = CInt(Int(DelayTime / IncNum)) + 1
+                LineNum = CInt(Int(DelayTime / IncNum)) + 1
                 NumLines = NumLines - 1
             End If
             TickY = Y_Step
             For i = 0 To NumLines
-                TmpX = XAxisStrt + ((SynSeisMod.xAxisIn * (IncNum * GrndRoll - _
+                TmpX = XAxisStrt + ((SynSeisMod.xAxisIn * (IncNum * LineNum - _
                        DelayTime)) / SweepTime)
                 If TmpX <= XAxisStrt + SynSeisMod.xAxisIn Then
                     e.Graphics.DrawLine(TmpPen, TmpX, TickY, TmpX, TickY + TickLen)
-                    datum = IncNum * GrndRoll
+                    datum = IncNum * LineNum
                     Prnt = datum.ToString("####0")
                     SizeOfString = PrintedSize(e.Graphics, Prnt, AxisFont)
                     StartX = TmpX - (SizeOfString.Width / 2)
@@ -425,7 +424,7 @@ NextI:  Next
                     PrintString(e.Graphics, Prnt, AxisFont, Brushes.Black, StartX, StartY)
                 Else : GoTo PrntyAxis
                 End If
-                GrndRoll = GrndRoll + 1
+                LineNum = LineNum + 1
             Next
         Else                            ' Print correct time label for undelayed time axis  
             TickY = Y_Step
@@ -471,18 +470,18 @@ PrntyAxis:
                 PrintString(e.Graphics, Prnt, AxisFont, Brushes.Black, StartX, StartY)
             Next
         End If
-        Ind = "Geophone Number"
+        Title = "Geophone Number"
         ' The width of the last geophone label is used to keep the rotated title clear of the
         ' numbers.
         TextWidth = SizeOfString.Width
-        SizeOfString = PrintedSize(e.Graphics, Ind, LabelFont)
+        SizeOfString = PrintedSize(e.Graphics, Title, LabelFont)
         StartX = XAxisStrt - TickLen - (2 * TextWidth) - SizeOfString.Height
         ' Adding half the string width centres the rotated text vertically, because after a 270
         ' degree turn the text runs upward from the origin.
         StartY = YAxisStrt + (SynSeisMod.yAxisIn / 2) + (SizeOfString.Width / 2)
         e.Graphics.TranslateTransform(StartX, StartY)
         e.Graphics.RotateTransform((270))
-        PrintString(e.Graphics, Ind, LabelFont, New SolidBrush _
+        PrintString(e.Graphics, Title, LabelFont, New SolidBrush _
                              (Color.Black), 0, 0)
         ' The transform must be reset, or everything drawn later would be rotated too.
         e.Graphics.ResetTransform()
@@ -497,38 +496,38 @@ PrntyAxis:
         ' Print the calculated values if needed                                              
         YAxisStrt = YAxisStrt + 4.5
         ' The report box starts 4.5 inches below the top of the axis.
-        Call Add_Information_Box(e, MarginWidth, PrntWd, YAxisStrt)
+        Call Add_Information_Box(e, marginLeft, PrntWd, YAxisStrt)
     End Sub
 
     Private Sub DrawGeophoneAxis()
         Dim TmpPen As New Pen(Color.Black, 1), TextLen As Integer, g As Graphics
         Dim LabelFont As New Font("Microsoft Sans Serif", 8, FontStyle.Bold)
         Dim TitleFont As New Font("Microsoft Sans Serif", 10, FontStyle.Bold)
-        Dim GrndRoll, GeoNum As Integer, SizeOfString As SizeF
+        Dim GeoNum, LabelGap As Integer, SizeOfString As SizeF
         Dim PosX, PosY As Integer, Title As String
         ' Display the geophone number axis                           
-        GeoNum = 6                   ' Amount of space between numbers and lines
+        LabelGap = 6                 ' Amount of space between numbers and lines
         g = CreateGraphics()
         GridInc = picSeis.ClientRectangle.Height / 25
         Strt_X = picSeis.Left
         ' Label i lands at i grid steps below the top, matching trace baseline i.
         Strt_Y = picSeis.Top + GridInc
-        For GrndRoll = 1 To MAXPHONES ' Create the geophone numbers along vert. axis. 
+        For GeoNum = 1 To MAXPHONES ' Create the geophone numbers along vert. axis. 
             If optFor.Checked Then
-                Num = CInt(25 - GrndRoll).ToString("##").PadLeft(2)
+                Num = (25 - GeoNum).ToString("##").PadLeft(2)
             ElseIf optRev.Checked Then
-                Num = GrndRoll.ToString("##").PadLeft(2)
+                Num = GeoNum.ToString("##").PadLeft(2)
             End If
             SizeOfString = g.MeasureString(Num, LabelFont)
-            PosX = CInt(Strt_X - SizeOfString.Width - GeoNum)
-            PosY = CInt(Strt_Y + (GrndRoll * GridInc) - GridInc - (SizeOfString.Height / 2))
+            PosX = CInt(Strt_X - SizeOfString.Width - LabelGap)
+            PosY = CInt(Strt_Y + (GeoNum * GridInc) - GridInc - (SizeOfString.Height / 2))
             g.DrawString(Num.PadLeft(2), LabelFont, Brushes.Black, PosX, PosY)
         Next
         Title = "Geophone Number"       ' String for vertical axis scale
         TextLen = SizeOfString.Width
-        PosX = CInt(Strt_X - (2 * GeoNum) - (TextLen * 1.5))
+        PosX = CInt(Strt_X - (2 * LabelGap) - (TextLen * 1.5))
         SizeOfString = g.MeasureString(Title, TitleFont)
-        PosX = CInt(picSeis.Left - (2.5 * GeoNum) - TextLen - (SizeOfString.Height))
+        PosX = CInt(picSeis.Left - (2.5 * LabelGap) - TextLen - (SizeOfString.Height))
         PosY = CInt(picSeis.Top + ((picSeis.Height + SizeOfString.Width) / 2))
         g.TranslateTransform(PosX, PosY)
         g.RotateTransform(270)
@@ -544,10 +543,10 @@ PrntyAxis:
         Dim TmpPen As New Pen(Color.Black, 1), g As Graphics
         Dim LabelFont As New Font("Microsoft Sans Serif", 8, FontStyle.Bold)
         Dim TitleFont As New Font("Microsoft Sans Serif", 10, FontStyle.Bold)
-        Dim GrndRoll, GeoNum As Integer, SizeOfString As SizeF
+        Dim LineNum, LabelGap As Integer, SizeOfString As SizeF
         Dim NumLines, PosX, PosY As Integer, Title As String
 
-        GeoNum = 6                                      ' Amount of space between numbers and lines
+        LabelGap = 6                                    ' Amount of space between numbers and lines
         If SweepTime <= 400 Then
             IncNum = 20
         ElseIf SweepTime > 400 And SweepTime <= 1000 Then
@@ -566,30 +565,30 @@ PrntyAxis:
         ' the trace area.
         Strt_X = picSeis.Left + ((picSeis.Width - picSeis.ClientRectangle.Width) / 2) ' Mark beginning of
         ' traces 
-        Strt_Y = picSeis.Top + picSeis.Height + GeoNum                 ' Put it beneath the traces
+        Strt_Y = picSeis.Top + picSeis.Height + LabelGap               ' Put it beneath the traces
         End_X = Strt_X + picSeis.ClientRectangle.Width                 ' Mark end of traces
         g.DrawLine(TmpPen, Strt_X, Strt_Y, End_X, Strt_Y)      ' Draw a line
         If DelayTime <> 0 Then                                      ' Determine number line to start with
             ' The label start and count follow the same rule as the printed time axis.
             If DelayTime Mod IncNum = 0 Then
-                GrndRoll = CInt(DelayTime / IncNum)           ' at start of trace and label the values for
+                LineNum = CInt(DelayTime / IncNum)            ' at start of trace and label the values for
                 NumLines = NumLines + 1
             Else
-                GrndRoll = CInt(Int(DelayTime / IncNum)) + 1   ' the labels on time axis
+                LineNum = CInt(Int(DelayTime / IncNum)) + 1    ' the labels on time axis
                 NumLines = NumLines - 1
             End If
             Y1 = Strt_Y
             For i = 0 To NumLines
-                X1 = Strt_X + (picSeis.ClientRectangle.Width * ((GrndRoll * IncNum) - _
+                X1 = Strt_X + (picSeis.ClientRectangle.Width * ((LineNum * IncNum) - _
                     DelayTime) / SweepTime)
                 If X1 <= Strt_X + picSeis.ClientRectangle.Width Then
-                    g.DrawLine(TmpPen, X1, Y1, X1, Y1 + GeoNum)
-                    Num = (IncNum * GrndRoll).ToString("###0")
+                    g.DrawLine(TmpPen, X1, Y1, X1, Y1 + LabelGap)
+                    Num = (IncNum * LineNum).ToString("###0")
                     SizeOfString = g.MeasureString(Num, LabelFont)
                     PosX = CInt(X1 - (SizeOfString.Width / 2))
-                    PosY = CInt(Y1 + GeoNum + (SizeOfString.Height * 0.25))
+                    PosY = CInt(Y1 + LabelGap + (SizeOfString.Height * 0.25))
                     g.DrawString(Num, LabelFont, Brushes.Black, PosX, PosY)
-                    GrndRoll = GrndRoll + 1
+                    LineNum = LineNum + 1
                 Else
                     Exit For
                 End If
@@ -599,11 +598,11 @@ PrntyAxis:
             For i = 0 To NumLines
                 X1 = Strt_X + (picSeis.ClientRectangle.Width * i * IncNum) / SweepTime
                 If X1 <= Strt_X + picSeis.ClientRectangle.Width Then
-                    g.DrawLine(TmpPen, X1, Y1, X1, Y1 + GeoNum)
+                    g.DrawLine(TmpPen, X1, Y1, X1, Y1 + LabelGap)
                     Num = (IncNum * i).ToString("###0")
                     SizeOfString = g.MeasureString(Num, LabelFont)
                     PosX = CInt(X1 - (SizeOfString.Width / 2))
-                    PosY = CInt(Y1 + GeoNum + (SizeOfString.Height * 0.25))
+                    PosY = CInt(Y1 + LabelGap + (SizeOfString.Height * 0.25))
                     g.DrawString(Num, LabelFont, Brushes.Black, PosX, PosY)
                 Else
                     Exit For
@@ -952,43 +951,43 @@ PrntyAxis:
         ' Nothing to redraw before the first seismogram has been drawn
         If IncNum = 0 Then Exit Sub
 
-        Dim GeoNum As Integer
+        Dim LabelGap As Integer
         Dim TmpPen As New Pen(Color.Black, 1), g As Graphics
         Dim LabelFont As New Font("Arial", 8, FontStyle.Bold)
         Dim TitleFont As New Font("Arial", 10, FontStyle.Bold)
-        Dim GrndRoll As Integer, SizeOfString As SizeF
+        Dim LineNum As Integer, SizeOfString As SizeF
         Dim TextLen As Integer
         Dim NumLines, PosX, PosY As Integer, Title As String
 
-        GeoNum = 6                                      ' Amount of space between numbers and lines
+        LabelGap = 6                                    ' Amount of space between numbers and lines
         g = CreateGraphics()
         g.Clear(BackColor)
         NumLines = CInt(SweepTime / IncNum)           ' Find number of grid lines that can be drawn in time axis
         Strt_X = picSeis.Left + ((picSeis.Width - picSeis.ClientRectangle.Width) / 2) ' Mark beginning of
         ' traces
-        Strt_Y = picSeis.Top + picSeis.Height + GeoNum                 ' Put it beneath the traces
+        Strt_Y = picSeis.Top + picSeis.Height + LabelGap               ' Put it beneath the traces
         End_X = Strt_X + picSeis.ClientRectangle.Width                 ' Mark end of traces
         g.DrawLine(TmpPen, Strt_X, Strt_Y, End_X, Strt_Y)      ' Draw a line
         If DelayTime <> 0 Then                                      ' Determine number line to start with
             If DelayTime Mod IncNum = 0 Then
-                GrndRoll = CInt(DelayTime / IncNum)           ' at start of trace and label the values for
+                LineNum = CInt(DelayTime / IncNum)            ' at start of trace and label the values for
                 NumLines = NumLines + 1
             Else
-                GrndRoll = CInt(Int(DelayTime / IncNum)) + 1   ' the labels on time axis
+                LineNum = CInt(Int(DelayTime / IncNum)) + 1    ' the labels on time axis
                 NumLines = NumLines - 1
             End If
             Y1 = Strt_Y
             For i = 0 To NumLines
-                X1 = Strt_X + (picSeis.ClientRectangle.Width * ((GrndRoll * IncNum) - _
+                X1 = Strt_X + (picSeis.ClientRectangle.Width * ((LineNum * IncNum) - _
                         DelayTime) / SweepTime)
                 If X1 <= Strt_X + picSeis.ClientRectangle.Width Then
-                    g.DrawLine(TmpPen, X1, Y1, X1, Y1 + GeoNum)
-                    Num = (IncNum * GrndRoll).ToString("###0")
+                    g.DrawLine(TmpPen, X1, Y1, X1, Y1 + LabelGap)
+                    Num = (IncNum * LineNum).ToString("###0")
                     SizeOfString = g.MeasureString(Num, LabelFont)
                     PosX = CInt(X1 - (SizeOfString.Width / 2))
-                    PosY = CInt(Y1 + GeoNum + (SizeOfString.Height * 0.25))
+                    PosY = CInt(Y1 + LabelGap + (SizeOfString.Height * 0.25))
                     g.DrawString(Num, LabelFont, Brushes.Black, PosX, PosY)
-                    GrndRoll = GrndRoll + 1
+                    LineNum = LineNum + 1
                 Else
                     Exit For
                 End If
@@ -998,11 +997,11 @@ PrntyAxis:
             For i = 0 To NumLines
                 X1 = Strt_X + (picSeis.ClientRectangle.Width * i * IncNum) / SweepTime
                 If X1 <= Strt_X + picSeis.ClientRectangle.Width Then
-                    g.DrawLine(TmpPen, X1, Y1, X1, Y1 + GeoNum)
+                    g.DrawLine(TmpPen, X1, Y1, X1, Y1 + LabelGap)
                     Num = (IncNum * i).ToString("###0")
                     SizeOfString = g.MeasureString(Num, LabelFont)
                     PosX = CInt(X1 - (SizeOfString.Width / 2))
-                    PosY = CInt(Y1 + GeoNum + (SizeOfString.Height * 0.25))
+                    PosY = CInt(Y1 + LabelGap + (SizeOfString.Height * 0.25))
                     g.DrawString(Num, LabelFont, Brushes.Black, PosX, PosY)
                 Else
                     Exit For
@@ -1025,15 +1024,15 @@ PrntyAxis:
                 Num = i.ToString("##")
             End If
             SizeOfString = g.MeasureString(Num, LabelFont)
-            PosX = CInt(Strt_X - SizeOfString.Width - GeoNum)
+            PosX = CInt(Strt_X - SizeOfString.Width - LabelGap)
             PosY = CInt(Strt_Y + (i * GridInc) - GridInc - (SizeOfString.Height / 2))
             g.DrawString(Num.PadLeft(2), LabelFont, Brushes.Black, PosX, PosY)
         Next
         Title = "Geophone Number"       ' String for vertical axis scale
         TextLen = SizeOfString.Width
-        PosX = CInt(Strt_X - (2 * GeoNum) - (TextLen * 1.5))
+        PosX = CInt(Strt_X - (2 * LabelGap) - (TextLen * 1.5))
         SizeOfString = g.MeasureString(Title, TitleFont)
-        PosX = CInt(picSeis.Left - (2.5 * GeoNum) - TextLen - (SizeOfString.Height))
+        PosX = CInt(picSeis.Left - (2.5 * LabelGap) - TextLen - (SizeOfString.Height))
         PosY = CInt(picSeis.Top + ((picSeis.Height + SizeOfString.Width) / 2))
         g.TranslateTransform(PosX, PosY)
         g.RotateTransform(270)
