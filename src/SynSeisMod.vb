@@ -74,9 +74,9 @@ Module SynSeisMod
         Dim i As Integer
         Dim Prog_Y As Single
         Dim No As String
-        Dim D As String
+        Dim T As String
         Dim V As String
-        Dim Lbl As String
+        Dim D As String
         Dim myFont As Font = New Font("Arial", 10, FontStyle.Regular)
         Dim XstartF As Single
         Dim XendF As Single
@@ -170,22 +170,22 @@ Module SynSeisMod
             ' Thickness and depth show dashes there, and only the velocity prints.
             If i < Project.Layers Then
                 No = i.ToString("##")
-                D = Project.Thick(i).ToString("#,##0.0")
-                Lbl = Project.Depth(i).ToString("#,##0.0")
+                T = Project.Thick(i).ToString("#,##0.0")
+                D = Project.Depth(i).ToString("#,##0.0")
                 V = Project.Vel(i).ToString("##,##0.0")
             Else
                 No = i.ToString("##")
+                T = "-----------"
                 D = "-----------"
-                Lbl = "-----------"
                 V = Project.Vel(i).ToString("##,##0.0")
             End If
 
             XendF = XstartF + 1.2
             PrintString(e.Graphics, No.PadLeft(2), myFont, Brushes.Black, XendF, YendF)
             XendF = XstartF + 1.85
-            PrintString(e.Graphics, D.PadLeft(7), myFont, Brushes.Black, XendF, YendF)
+            PrintString(e.Graphics, T.PadLeft(7), myFont, Brushes.Black, XendF, YendF)
             XendF = XstartF + 2.85
-            PrintString(e.Graphics, Lbl.PadLeft(7), myFont, Brushes.Black, XendF, YendF)
+            PrintString(e.Graphics, D.PadLeft(7), myFont, Brushes.Black, XendF, YendF)
             XendF = XstartF + 3.7
             PrintString(e.Graphics, V.PadLeft(8), myFont, Brushes.Black, XendF, YendF)
         Next i
@@ -245,10 +245,10 @@ Module SynSeisMod
         Dim ITER As Integer                'Geophone counter.
         Dim L As Integer                   'Index variable used in time computations.
         Dim W As Single                    'Sum of the layer thicknesses from the surface to the bottom of the L^th layer.
-        Dim V2 As Single                   'Computed reflection travel time (seconds) from a particular interface.
+        Dim ReflTime As Single             'Computed reflection travel time (seconds) from a particular interface.
         Dim VD As Single                   'Sum of the vertical travel times through the layers.
         Dim VDSq As Single                 'Sum of the squares of the layer velocities times the vertical travel times.
-        Dim i As Single                    'Distance of a geophone location from the shot point.
+        Dim X As Single                    'Distance of a geophone location from the shot point.
         Dim RMSVelAtDepth() As Single      'Root-Mean-Square velocity for a layer at a specific depth below the surface.
 
         '******************************************************************************
@@ -270,10 +270,10 @@ Module SynSeisMod
 
             'Compute the reflection times for the user specified geophone locations.
             For ITER = 1 To MAXPHONES
-                i = Spacing(ITER)
+                X = Spacing(ITER)
 
                 'Compute the time by direct travel (seismic energy source to a specific geophone).
-                ReflTimes(ITER, 1) = 1000 * i / V(1) 'Time in milliseconds.
+                ReflTimes(ITER, 1) = 1000 * X / V(1) 'Time in milliseconds.
 
                 'Compute back scatter reflection times for each geophone at the surface
                 'that has reflected back from an interface within the subsurface
@@ -282,12 +282,12 @@ Module SynSeisMod
                 For L = 1 To nLay - 1
                     W = W + Thk(L)
                     ' Hyperbolic reflection time at the RMS velocity, where 2W is the two-way
-                    ' vertical path. For i=0, W=100 and RMS=1000 this is 0.2 s, stored as 200 ms.
-                    V2 = Math.Sqrt(i * i + 4 * W * W) / RMSVelAtDepth(L)
+                    ' vertical path. For X=0, W=100 and RMS=1000 this is 0.2 s, stored as 200 ms.
+                    ReflTime = Math.Sqrt(X * X + 4 * W * W) / RMSVelAtDepth(L)
                     ' Column L+1 holds the reflection from the base of layer L, and column 1 holds
                     ' the direct arrival. ReflTimes therefore needs columns 1 to nLay and rows 1
                     ' to MAXPHONES.
-                    ReflTimes(ITER, L + 1) = V2 * 1000
+                    ReflTimes(ITER, L + 1) = ReflTime * 1000
                 Next L
             Next ITER
 
@@ -319,33 +319,33 @@ Module SynSeisMod
         Dim V1 As Single        'Layer velocity between the surface and the top of a subsurface layer.
         Dim V2 As Single        'Velociy of a subsurface layer.
         Dim Term As Double      'Variable used to temporarily store a division of two velocities.
-        Dim i As Single         'Distance of a geophone location from the shot point.
+        Dim X As Single         'Distance of a geophone location from the shot point.
         Dim ITER As Integer     'Counter variable.
 
-        Dim HiLayVel() As Single 'Accumulated delay time above a particular subsurface layer (-1 when no refraction occurs).
+        Dim DelayTime() As Single 'Accumulated delay time above a particular subsurface layer (-1 when no refraction occurs).
 
         '******************************************************************************
         'Begin coding
         Try
             'Redimension some variables.
-            ReDim HiLayVel(nLay + 1)
+            ReDim DelayTime(nLay + 1)
 
             'Initialize some variables.
             Xcrit(1) = 0.0
-            HiLayVel(1) = 0.0
+            DelayTime(1) = 0.0
 
             'Compute the direct arrival times for the user specified geophone locations.
             For ITER = 1 To MAXPHONES
                 'Compute the time by direct travel (seismic energy source to a specific geophone).
-                i = Spacing(ITER)
-                RFRtimes(ITER, 1) = 1000 * i / V(1) 'Time in milliseconds.
+                X = Spacing(ITER)
+                RFRtimes(ITER, 1) = 1000 * X / V(1) 'Time in milliseconds.
             Next ITER
 
             ' For each deeper layer Z, sums the slant time and horizontal offset of the down and
             ' up legs through every layer above it, with sin(Theta) = V(L)/V(Z).
             For Z = 2 To nLay
                 V2 = V(Z)              'This is the velocity of a given layer.
-                HiLayVel(Z) = 0.0      'Initialize the accumulated delay time for the z^th layer.
+                DelayTime(Z) = 0.0     'Initialize the accumulated delay time for the z^th layer.
                 Xcrit(Z) = 0.0         'Initialize the critical distance variable for the z^th layer.
                 For L = 1 To Z - 1          'Now, for a given layer, "z", find the velocity of every layer above that layer.
                     V1 = V(L)               'This is the velocity of an upper layer.
@@ -353,14 +353,14 @@ Module SynSeisMod
                     ' than V2 exits the loop first. This keeps the Arcsin argument inside its
                     ' domain.
                     If V1 >= V2 Then        'Wave propagates within the "z"^th layer (possible deeper refraction wave).
-                        HiLayVel(Z) = -1    'Set the indicator to a flagged value.
+                        DelayTime(Z) = -1   'Set the indicator to a flagged value.
                         Exit For            'Exit the loop if a higher velocity layer is encountered.
                     End If
                     Term = V1 / V2          'Since the velocity in an unerlying layer is greater than that in an upper layer, the wave (if there is one) is refracted along the top of the "z"^th layer.
                     Theta = Arcsin(Term)    'Compute the angle between the vertical and the refraction raypath.
                     ' Worked example: V(1)=1000, V(2)=2000 and Thk(1)=100 give Theta=30 degrees,
-                    ' HiLayVel(2)=2*1000*100/(0.866*1000)=230.9 ms and Xcrit(2)=2*100*0.577=115.5.
-                    HiLayVel(Z) = HiLayVel(Z) + ((2 * 1000 * Thk(L)) / (Math.Cos(Theta) * V(L))) 'Time to travel from an upper layer to the top of a lower layer.
+                    ' DelayTime(2)=2*1000*100/(0.866*1000)=230.9 ms and Xcrit(2)=2*100*0.577=115.5.
+                    DelayTime(Z) = DelayTime(Z) + ((2 * 1000 * Thk(L)) / (Math.Cos(Theta) * V(L))) 'Time to travel from an upper layer to the top of a lower layer.
                     Xcrit(Z) = Xcrit(Z) + (2 * Thk(L) * Math.Tan(Theta)) 'The critical distance to travel from an upper layer to the top of a lower layer.
                 Next L
             Next Z
@@ -368,23 +368,23 @@ Module SynSeisMod
             'Now, compute the refraction times (travel times) for the user-specified locations.
             For ITER = 1 To MAXPHONES
                 'Compute the time by direct travel (seismic energy source to a specific geophone).
-                i = Spacing(ITER)
-                RFRtimes(ITER, 1) = 1000 * i / V(1) 'Time in milliseconds.
+                X = Spacing(ITER)
+                RFRtimes(ITER, 1) = 1000 * X / V(1) 'Time in milliseconds.
 
                 'Compute the refraction times at each geophone that are refracted from
                 'each of the layers (interfaces) within the subsurface.  Refraction times are in milliseconds.
                 For Z = 2 To nLay
                     'When criteria are not met, set the variable to zero "0".
-                    If Xcrit(Z) > i Then
+                    If Xcrit(Z) > X Then
                         RFRtimes(ITER, Z) = 0.0
-                    ElseIf HiLayVel(Z) < 0 Then
+                    ElseIf DelayTime(Z) < 0 Then
                         RFRtimes(ITER, Z) = 0.0
                     Else
                         ' Head-wave time is the run along the top of layer Z plus the down and up
-                        ' legs. With the numbers above and i=200 this is
+                        ' legs. With the numbers above and X=200 this is
                         ' (200-115.5)*1000/2000=42.3, plus 230.9, giving 273.2 ms, later than the
                         ' 200 ms direct arrival.
-                        RFRtimes(ITER, Z) = ((i - Xcrit(Z)) * 1000 / V(Z)) + HiLayVel(Z)
+                        RFRtimes(ITER, Z) = ((X - Xcrit(Z)) * 1000 / V(Z)) + DelayTime(Z)
                     End If
                 Next Z
             Next ITER
