@@ -7,10 +7,10 @@ Public Class frmInput
 	Inherits System.Windows.Forms.Form
 	
 	Dim NoRefractionAnalysis As Boolean
-    Dim ComptedTimes As Boolean
+    Dim ComputedTimes As Boolean
 	Dim InputAsThk As Boolean
 	Dim nSpacType As String
-    Dim nGeoSpac() As Single, nVel() As Single, nThk() As Single, nCsntSpac As Single, nOffset As Single
+    Dim nGeoSpac() As Single, nVel() As Single, nThk() As Single, nConstSpac As Single, nOffset As Single
     Dim RFLtimes(,) As Single
 	Dim RFRtimes(,) As Single
 	Dim ArrivalTimes() As Single
@@ -152,7 +152,7 @@ Public Class frmInput
 
                 editGeoInt.Enabled = True
                 editGeoInt.BackColor = Color.White
-                editGeoInt.Text = nCsntSpac.ToString("###0.0")
+                editGeoInt.Text = nConstSpac.ToString("###0.0")
 
                 lblGeoInt.Enabled = True
             ElseIf nSpacType = "V" Then
@@ -230,16 +230,14 @@ Public Class frmInput
         ' nSpacType stays empty until a spacing option is checked, so a run stops here before
         ' either is chosen.
         If nSpacType <> "C" And nSpacType <> "V" Then
-            Dim ctmp As String = "GEOPHONE INTERVAL has not been defined!"
-            MessageBox.Show(ctmp, "Data Input Error", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            MessageBox.Show("GEOPHONE INTERVAL has not been defined!", "Data Input Error", MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
         End If
 
         ' Val returns 0 for a blank or non-numeric box. A blank interval fails here, while a blank
         ' offset passes the test below as zero.
         If nSpacType = "C" And Val(editGeoInt.Text) <= 0 Then
-            Dim ctmp As String = "GEOPHONE INTERVAL has not been defined!"
-            MessageBox.Show(ctmp, "Data Input Error", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            MessageBox.Show("GEOPHONE INTERVAL has not been defined!", "Data Input Error", MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
         End If
 
@@ -249,8 +247,7 @@ Public Class frmInput
                     ' A blank cell reads as Nothing, which the late-bound comparison treats as
                     ' zero, so a blank counts as undefined.
                     If .Cells(0, i).Value <= 0 Then
-                        Dim ctmp As String = "GEOPHONE INTERVAL has not been defined for column " & i.ToString & "!"
-                        MessageBox.Show(ctmp, "Data Input Error", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                        MessageBox.Show("GEOPHONE INTERVAL has not been defined for column " & i.ToString & "!", "Data Input Error", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                         Exit Sub
                     End If
                 Next i
@@ -258,9 +255,7 @@ Public Class frmInput
             With sprdInterval2.Sheets(0)
                 For i = 0 To .ColumnCount - 1
                     If .Cells(0, i).Value <= 0 Then
-                        Dim itmp As Integer = i + 12
-                        Dim ctmp As String = "GEOPHONE INTERVAL has not been defined for column " & itmp.ToString & "!"
-                        MessageBox.Show(ctmp, "Data Input Error", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                        MessageBox.Show("GEOPHONE INTERVAL has not been defined for column " & (i + 12).ToString & "!", "Data Input Error", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                         Exit Sub
                     End If
                 Next i
@@ -268,19 +263,18 @@ Public Class frmInput
         End If
 
         If Val(editOffset.Text) < 0 Then
-            Dim ctmp As String = "An invalid SHOT OFFSET has been entered!"
-            MessageBox.Show(ctmp, "Data Input Error", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            MessageBox.Show("An invalid SHOT OFFSET has been entered!", "Data Input Error", MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
         End If
         nOffset = Val(editOffset.Text)
         ReDim nGeoSpac(MAXPHONES)
         If optConst.Checked Then
-            nCsntSpac = Val(editGeoInt.Text)
+            nConstSpac = Val(editGeoInt.Text)
             For i = 1 To MAXPHONES
                 ' nGeoSpac holds each geophone's distance from the shot, not the gap between
                 ' geophones. With offset 10 and interval 5, geophone 1 is at 10 and geophone 24 at
                 ' 10 + 23 × 5 = 125.
-                nGeoSpac(i) = nOffset + (i - 1) * nCsntSpac
+                nGeoSpac(i) = nOffset + (i - 1) * nConstSpac
             Next i
         ElseIf optVar.Checked Then
             ReDim VarSpacing(MAXPHONES)
@@ -317,25 +311,25 @@ Public Class frmInput
             ' A set ChkErr ends the run before Accept is enabled. It is cleared here so it does
             ' not carry into the next run.
             If ChkErr Then
-                ChkErr = False
+                ChkErr = 0
                 Exit Sub
             End If
         Else
             Call Compute_Refraction_Times(nVel, nThk, nLayers, nGeoSpac, RFRtimes, ArrivalTimes, nLayNum, nXcrit)
             If ChkErr Then
-                ChkErr = False
+                ChkErr = 0
                 Exit Sub
             End If
             Call Compute_Reflection_Times(nVel, nThk, nLayers, nGeoSpac, RFLtimes)
             If ChkErr Then
-                ChkErr = False
+                ChkErr = 0
                 Exit Sub
             End If
         End If
         cmdAccept.Enabled = True
 
         ResetSpreadResults(2)
-        ComptedTimes = True
+        ComputedTimes = True
     End Sub
 
     ''' <summary>
@@ -344,17 +338,13 @@ Public Class frmInput
     ''' spacing-type and text-box handlers disable it, so changing those needs a new computation.
     ''' </summary>
     Private Sub cmdAccept_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdAccept.Click
-        Dim ctmp As String
-
         If nSpacType <> "C" And nSpacType <> "V" Then
-            ctmp = "GEOPHONE INTERVAL has not been defined!"
-            MessageBox.Show(ctmp, "Data Input Error", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            MessageBox.Show("GEOPHONE INTERVAL has not been defined!", "Data Input Error", MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
         End If
 
         If nSpacType = "C" And Val(editGeoInt.Text) <= 0 Then
-            ctmp = "GEOPHONE INTERVAL has not been defined!"
-            MessageBox.Show(ctmp, "Data Input Error", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            MessageBox.Show("GEOPHONE INTERVAL has not been defined!", "Data Input Error", MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
         End If
 
@@ -362,8 +352,7 @@ Public Class frmInput
             With sprdInterval1.Sheets(0)
                 For i = 0 To .ColumnCount - 1
                     If .Cells(0, i).Value <= 0 Then
-                        ctmp = "GEOPHONE INTERVAL has not been defined for column " & i.ToString & "!"
-                        MessageBox.Show(ctmp, "Data Input Error", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                        MessageBox.Show("GEOPHONE INTERVAL has not been defined for column " & i.ToString & "!", "Data Input Error", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                         Exit Sub
                     End If
                 Next i
@@ -371,9 +360,7 @@ Public Class frmInput
             With sprdInterval2.Sheets(0)
                 For i = 0 To .ColumnCount - 1
                     If .Cells(0, i).Value <= 0 Then
-                        Dim itmp As Integer = i + 12
-                        ctmp = "GEOPHONE INTERVAL has not been defined for column " & itmp.ToString & "!"
-                        MessageBox.Show(ctmp, "Data Input Error", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                        MessageBox.Show("GEOPHONE INTERVAL has not been defined for column " & (i + 12).ToString & "!", "Data Input Error", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                         Exit Sub
                     End If
                 Next i
@@ -381,8 +368,7 @@ Public Class frmInput
         End If
 
         If Val(editOffset.Text) < 0 Then
-            ctmp = "An invalid SHOT OFFSET has been entered!"
-            MessageBox.Show(ctmp, "Data Input Error", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            MessageBox.Show("An invalid SHOT OFFSET has been entered!", "Data Input Error", MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
         End If
 
@@ -470,11 +456,7 @@ Public Class frmInput
     ''' Cancel writes nothing to Project; it closes with ChkErr set.
     ''' </summary>
     Private Sub cmdCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdCancel.Click
-        Dim prompt As String
-
-        prompt = "If you quit the input session, no new data will be retained.  Do you wish to quit the data input session?"
-        Dim rval As DialogResult = MessageBox.Show(prompt, "Warning", MessageBoxButtons.YesNo)
-        If rval = Windows.Forms.DialogResult.No Then
+        If MessageBox.Show("If you quit the input session, no new data will be retained.  Do you wish to quit the data input session?", "Warning", MessageBoxButtons.YesNo) = Windows.Forms.DialogResult.No Then
             Exit Sub
         End If
         ChkErr = 1
@@ -590,14 +572,12 @@ Public Class frmInput
             For i = 0 To nInterfaces - 1
                 If InputAsThk Then
                     If .Cells(i, 0).Value <= 0 Then
-                        Dim ctmp As String = "An invalid THICKNESS for layer " & i.ToString & " has been entered!"
-                        MessageBox.Show(ctmp, "Data Input Error", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                        MessageBox.Show("An invalid THICKNESS for layer " & i.ToString & " has been entered!", "Data Input Error", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                         Exit Sub
                     End If
                 ElseIf Not InputAsThk Then
                     If .Cells(i, 0).Value <= 0 Then
-                        Dim ctmp As String = "An invalid DEPTH for layer " & i.ToString & " has been entered!"
-                        MessageBox.Show(ctmp, "Data Input Error", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                        MessageBox.Show("An invalid DEPTH for layer " & i.ToString & " has been entered!", "Data Input Error", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                         Exit Sub
                     End If
                 End If
@@ -606,25 +586,23 @@ Public Class frmInput
             If Not InputAsThk Then
                 ' Depths must not decrease downward. Each depth is compared only with the one
                 ' directly above it, so a depth equal to the one above passes this check.
-                Dim lasthick As Double = .Cells(0, 0).Value
+                Dim lastdepth As Double = .Cells(0, 0).Value
                 For i = 1 To nInterfaces - 1
-                    Dim thk As Double = .Cells(i, 0).Value
+                    Dim depth As Double = .Cells(i, 0).Value
 
-                    If thk < lasthick Then
-                        Dim ctmp As String = "An invalid Depth for layer " & i.ToString & " has been entered!"
-                        MessageBox.Show(ctmp, "Data Input Error", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                    If depth < lastdepth Then
+                        MessageBox.Show("An invalid Depth for layer " & i.ToString & " has been entered!", "Data Input Error", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                         ChkErr = 1
                         Exit Sub
                     End If
-                    lasthick = thk
+                    lastdepth = depth
                 Next
             End If
 
             ' Every layer, including the bottom one, needs a velocity above zero.
             For i = 0 To nLayers - 1
                 If .Cells(i, 1).Value <= 0 Then
-                    Dim ctmp As String = "An invalid VELOCITY for layer " & i.ToString & " has been entered!"
-                    MessageBox.Show(ctmp, "Data Input Error", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                    MessageBox.Show("An invalid VELOCITY for layer " & i.ToString & " has been entered!", "Data Input Error", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                     Exit Sub
                 End If
             Next i
@@ -665,9 +643,7 @@ Public Class frmInput
             ' answering No also turns off Compute Times and Accept, which an earlier acceptance
             ' may have turned on.
             If nVel(i) > nVel(i + 1) Then
-                Dim ctmp As String = "VELOCITY INVERSION; an overlying velocity is greater than an underlying velocity!  REFRACTION analysis will not be performed, however, reflection seismograms may be produced.  Do you wish to continue with the computations?"
-                Dim rval As DialogResult = MessageBox.Show(ctmp, "Warning", MessageBoxButtons.YesNo, MessageBoxIcon.Warning)
-                If rval = Windows.Forms.DialogResult.No Then
+                If MessageBox.Show("VELOCITY INVERSION; an overlying velocity is greater than an underlying velocity!  REFRACTION analysis will not be performed, however, reflection seismograms may be produced.  Do you wish to continue with the computations?", "Warning", MessageBoxButtons.YesNo, MessageBoxIcon.Warning) = Windows.Forms.DialogResult.No Then
                     cmdCompTime.Enabled = False : cmdAccept.Enabled = False
                     Exit Sub
                 End If
@@ -1082,10 +1058,10 @@ Public Class frmInput
 
     ''' <summary>
     ''' This loads the saved model into the form fields. Stored values are thicknesses, so
-    ''' InputAsThk starts True, and ComptedTimes is True because the times come with the project.
+    ''' InputAsThk starts True, and ComputedTimes is True because the times come with the project.
     ''' </summary>
     Private Sub Set_Previous_Parms()
-        ComptedTimes = True
+        ComputedTimes = True
         InputAsThk = True
         nUnits = Project.Units
 
@@ -1094,7 +1070,7 @@ Public Class frmInput
 
         nOffset = Project.ShotOffset
         nSpacType = Project.SpacType
-        nCsntSpac = Project.ConstGeoSpac
+        nConstSpac = Project.ConstGeoSpac
         NoRefractionAnalysis = Project.NoRefract
 
         ReDim nGeoSpac(MAXPHONES)

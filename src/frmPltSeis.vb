@@ -686,7 +686,7 @@ PrntyAxis:
         Call PlotSeismogram()                                                ' Plot seismogram if needed                   
         Me.Cursor = Cursors.Arrow
         ' If ChkErr is set, it is cleared and printing stays disabled.
-        If ChkErr Then ChkErr = False : Exit Sub
+        If ChkErr Then ChkErr = 0 : Exit Sub
         cmdDraw.Text = "Redraw Seismogram"
         ' Printing is enabled only after a completed draw. Every input handler disables it again,
         ' so a printout always matches the Trace, SweepLen and IncLine of the last draw.
@@ -878,7 +878,7 @@ PrntyAxis:
                 Dim frmAxis As New frmAxesDim()
                 frmAxis.ShowDialog()                 ' Get time axis dimensions
                 ' If ChkErr is set after the axis dialog, it is cleared and printing stops.
-                If ChkErr Then ChkErr = False : Exit Sub
+                If ChkErr Then ChkErr = 0 : Exit Sub
                 ' The dialog edits a copy of the document settings, which are written back only on
                 ' OK.
                 PageSetupDialog.PageSettings = PrintDoc.DefaultPageSettings
