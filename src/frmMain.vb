@@ -617,7 +617,7 @@ Public Class frmMain
     Private Sub SaveReport(ByVal FileName As String)
 
         Dim i As Integer                'layer counter
-        Dim sDepth As String            'string depth
+        Dim sValue As String            'string value
         Dim sVel As String              'string velocity
         Dim sThick As String            'string thickness
         Dim sGeoSpacInc As String       'string geophone spacing increment
@@ -649,29 +649,29 @@ Public Class frmMain
 
             'For each LAYER do the velocities and thicknesses must be printed out
             For i = 1 To Project.Layers
-                ' sDepth holds the layer number here; it is reused below for the shot offset and
+                ' sValue holds the layer number here; it is reused below for the shot offset and
                 ' interval.
-                sDepth = Format(i, "##")
+                sValue = Format(i, "##")
                 sVel = Format(Project.Vel(i), "####0.0")
                 If i <> Project.Layers Then
                     sThick = Format(Project.Thick(i), "##0.0")
-                    PrintLine(1, SPC(12), sDepth.PadLeft(2), TAB(26), sVel.PadLeft(7), TAB(49), sThick.PadLeft(5))
+                    PrintLine(1, SPC(12), sValue.PadLeft(2), TAB(26), sVel.PadLeft(7), TAB(49), sThick.PadLeft(5))
                 ElseIf i = Project.Layers Then
                     ' The last layer has no thickness, so dashes are printed in its place.
                     sThick = "-----"
-                    PrintLine(1, SPC(12), sDepth.PadLeft(2), TAB(26), sVel.PadLeft(7), TAB(49), sThick)
+                    PrintLine(1, SPC(12), sValue.PadLeft(2), TAB(26), sVel.PadLeft(7), TAB(49), sThick)
                 End If
             Next
 
             PrintLine(1)
-            sDepth = Format(Project.ShotOffset, "##0.0")
+            sValue = Format(Project.ShotOffset, "##0.0")
             ' Dlbl was set to feet or metres when the units were read.
-            PrintLine(1, "Shot Offset: ", sDepth & Dlbl)
+            PrintLine(1, "Shot Offset: ", sValue & Dlbl)
 
             'If the constant interval is used it must be printed out
             If Project.SpacType = "C" Then
-                sDepth = Format(Project.ConstGeoSpac, "##0.0")
-                PrintLine(1, "Geophone Interval: ", sDepth & Dlbl)
+                sValue = Format(Project.ConstGeoSpac, "##0.0")
+                PrintLine(1, "Geophone Interval: ", sValue & Dlbl)
             Else
                 PrintLine(1, "Geophone Interval: Variable")
             End If

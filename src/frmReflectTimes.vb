@@ -10,7 +10,7 @@ Public Class frmReflectTimes
     Private Sub frmReflectTimes_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Displays the two-way reflection times in msec
 
-        Dim Irfl, Iroll As Integer                  ' Indices for Reflection, Roll
+        Dim Irfl, Irow As Integer                   ' Indices for Reflection, Row
         Dim NumCell As New NumberCellType           ' Converts numerical data to strings
         NumCell.DecimalPlaces = 2                   ' 2 decimal digits
 
@@ -35,19 +35,19 @@ Public Class frmReflectTimes
             Next Irfl
 
             ' Display the geophone spacings
-            For Iroll = 0 To .RowCount - 1
+            For Irow = 0 To .RowCount - 1
                 ' Row count is not set here; it comes from the sheet models loaded in the
                 ' designer. GeoSpacing is read from index 1.
-                .Cells(Iroll, 0).Value = Project.GeoSpacing(Iroll + 1)
-            Next Iroll
+                .Cells(Irow, 0).Value = Project.GeoSpacing(Irow + 1)
+            Next Irow
 
             ' Display the reflection times
             For Irfl = 1 To .ColumnCount - 1
-                For Iroll = 0 To .RowCount - 1
+                For Irow = 0 To .RowCount - 1
                     ' Sheet row 0 reads array row 1, and sheet column Irfl reads array column Irfl
                     ' + 1, so interface 1 comes from column 2.
-                    .Cells(Iroll, Irfl).Value = Project.RFL_Times(Iroll + 1, Irfl + 1)
-                Next Iroll
+                    .Cells(Irow, Irfl).Value = Project.RFL_Times(Irow + 1, Irfl + 1)
+                Next Irow
             Next Irfl
         End With
     End Sub

@@ -9,7 +9,7 @@ Public Class frmRefractTimes
     Private Sub frmRefractTimes_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Displays the refraction times in msec, one column per interface
 
-        Dim Irfr, Iroll As Integer                  ' Indices for Refraction, Roll
+        Dim Irfr, Irow As Integer                   ' Indices for Refraction, Row
         Dim NumCell As New NumberCellType           ' Converts numerical data to strings
         NumCell.DecimalPlaces = 2                   ' 2 decimal digits
 
@@ -31,18 +31,18 @@ Public Class frmRefractTimes
             Next Irfr
 
             ' Display the geophone spacings
-            For Iroll = 0 To .RowCount - 1
-                .Cells(Iroll, 0).Value = Project.GeoSpacing(Iroll + 1)
-            Next Iroll
+            For Irow = 0 To .RowCount - 1
+                .Cells(Irow, 0).Value = Project.GeoSpacing(Irow + 1)
+            Next Irow
 
             ' After an accepted velocity inversion no refraction times were computed.
             If Project.NoRefract Then Exit Sub
 
             ' Column 1 of RFR_Times is the direct ray, so interface Irfr comes from column Irfr + 1.
             For Irfr = 1 To .ColumnCount - 1
-                For Iroll = 0 To .RowCount - 1
-                    .Cells(Iroll, Irfr).Value = Project.RFR_Times(Iroll + 1, Irfr + 1)
-                Next Iroll
+                For Irow = 0 To .RowCount - 1
+                    .Cells(Irow, Irfr).Value = Project.RFR_Times(Irow + 1, Irfr + 1)
+                Next Irow
             Next Irfr
         End With
     End Sub
