@@ -276,7 +276,7 @@ NextI:  Next
         ' Prints seismogram as displayed on-screen. Upon completion, the time axis      
         ' is printed and the calculation summary is also, if selected.                   
         Dim TmpPen As Pen
-        Dim TextWidth, TickLen As Single, TmpInt As Integer, i As Integer
+        Dim TextWidth, TickLen As Single, i As Integer
         Dim Prnt As String, TitleFont As New Font("Arial", 14, FontStyle.Bold)
         Dim LabelFont As New Font("Arial", 12, FontStyle.Bold), LineNum, NumLines As Integer
         Dim AxisFont As New Font("Arial", 10, FontStyle.Bold), Title As String
@@ -453,9 +453,8 @@ PrntyAxis:
         ' Print geophone labels left of the seismogram                
         If optFor.Checked Then
             For i = 1 To MAXPHONES
-                TmpInt = 25 - i
                 ' PadLeft keeps one-digit numbers right-aligned with two-digit ones.
-                Prnt = TmpInt.ToString("##").PadLeft(2)
+                Prnt = (25 - i).ToString("##").PadLeft(2)
                 SizeOfString = PrintedSize(e.Graphics, Prnt, AxisFont)
                 StartX = XAxisStrt - (1.2 * SizeOfString.Width)
                 StartY = YAxisStrt + (i * Y_Inc) - Y_Inc - (SizeOfString.Height / 2)

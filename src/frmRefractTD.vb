@@ -574,7 +574,6 @@ Public Class frmRefractTD
             ptemp = PrintDoc.DefaultPageSettings.PaperSize
             pw = (ptemp.Width / 100) - LMarg - RMarg
             ph = (ptemp.Height / 100) - TMarg - BMarg
-            ptemp = Nothing
         ElseIf PrintDoc.DefaultPageSettings.Landscape = True Then
             Dim ptemp As System.Drawing.Printing.PaperSize
             ptemp = PrintDoc.DefaultPageSettings.PaperSize
@@ -582,7 +581,6 @@ Public Class frmRefractTD
             ' page never gets the information box, and the flag stays set for later prints.
             pw = (ptemp.Height / 100) - LMarg - RMarg
             ph = (ptemp.Width / 100) - TMarg - BMarg
-            ptemp = Nothing
             PrntTDOnly = True
         End If
 
